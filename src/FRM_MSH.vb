@@ -139,9 +139,9 @@ Public Class frm_MSH
         Select Case Noe_form
             Case Zen_Noe_Form.Tablo : frm = New frm_M_Tablo
             Case Zen_Noe_Form.Moshtary : frm = New frm_M_Moshtary
-            Case Zen_Noe_Form.Monasebat : frm = New frm_ST_Taghvim
+            Case Zen_Noe_Form.Taghvim : frm = New frm_ST_Taghvim
             Case Zen_Noe_Form.Ejare : frm = New frm_M_Ejare
-            Case Zen_Noe_Form.User : frm = New frm_M_User
+            Case Zen_Noe_Form.UserHa : frm = New frm_M_User
             Case Else : Exit Sub
         End Select
 
@@ -154,7 +154,7 @@ Public Class frm_MSH
 
         If DGW.RowCount > 0 Then
             Select Case Noe_form
-                Case Zen_Noe_Form.Monasebat
+                Case Zen_Noe_Form.Taghvim
                     If MDL_Form_Load(Me, New frm_ST_Taghvim, CInt(Val(DGW.CurrentRow.Cells(1).Value)), Nothing, True) = DialogResult.Yes Then SMA("")
                 Case Zen_Noe_Form.Moshtary
                     If MDL_Form_Load(Me, New frm_M_Moshtary, CInt(Val(DGW.CurrentRow.Cells(1).Value)), Nothing, True) = DialogResult.Yes Then SMA("")
@@ -162,7 +162,7 @@ Public Class frm_MSH
                     If MDL_Form_Load(Me, New frm_M_Tablo, CInt(Val(DGW.CurrentRow.Cells(1).Value)), Nothing, True) = DialogResult.Yes Then SMA("")
                 Case Zen_Noe_Form.Ejare
                     If MDL_Form_Load(Me, New frm_M_Ejare, CInt(Val(DGW.CurrentRow.Cells(1).Value)), Nothing, True) = DialogResult.Yes Then SMA("")
-                Case Zen_Noe_Form.User
+                Case Zen_Noe_Form.UserHa
                     If MDL_Form_Load(Me, New frm_M_User, CInt(Val(DGW.CurrentRow.Cells(1).Value)), Nothing, True) = DialogResult.Yes Then SMA("")
 
             End Select
@@ -180,11 +180,11 @@ Public Class frm_MSH
         Me.cmdSelect.Visible = Me.MainIsSelect
         On Error GoTo L2
         Select Case Noe_form
-            Case Zen_Noe_Form.Monasebat : SMA_ST_Monasebat(Sql_str)
+            Case Zen_Noe_Form.Taghvim : SMA_ST_Monasebat(Sql_str)
             Case Zen_Noe_Form.Moshtary : SMA_M_Moshtary(Sql_str)
             Case Zen_Noe_Form.Tablo : SMA_M_Tablo(Sql_str)
             Case Zen_Noe_Form.Ejare : SMA_M_Ejare(Sql_str)
-            Case Zen_Noe_Form.User : SMA_M_User(Sql_str)
+            Case Zen_Noe_Form.UserHa : SMA_M_User(Sql_str)
         End Select
 
         ' The search list is filled only once, because the columns stay the same on every reload.

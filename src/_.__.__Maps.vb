@@ -56,6 +56,7 @@ Module Mdls_Maps
             End
         End If
         Mdl_Setting_Update_Master()
+        If frm_Splash.ShowDialog() = DialogResult.Yes Then Application.Run(MdiMainForm)
 
     End Sub
 

@@ -17,17 +17,17 @@ Public Class frm_ST_MsgBox
 
         ' Only images 0 to 2 are used; any other kind shows no icon.
         Select Case MdlsMsgBox.MsgboxNoe
-            Case Noe_Msgbox.THINKING, Noe_Msgbox.DEFAULT_THINKING
+            Case Noe_Msgbox.OkOnlyExcl, Noe_Msgbox.YesNoExcl
                 PictureBox1.Image = ImageList1.Images(0)
-            Case Noe_Msgbox.ERRORS, Noe_Msgbox.DEFAULT_ERRORS
+            Case Noe_Msgbox.OkOnlyCrit, Noe_Msgbox.YesNoCrit
                 PictureBox1.Image = ImageList1.Images(1)
-            Case Noe_Msgbox.INFORMATION, Noe_Msgbox.DEFAULT_INFORMATION
+            Case Noe_Msgbox.OkOnlyInfo, Noe_Msgbox.YesNoInfo
                 PictureBox1.Image = ImageList1.Images(2)
         End Select
 
 
         Select Case MdlsMsgBox.MsgboxNoe
-            Case Noe_Msgbox.THINKING, Noe_Msgbox.ERRORS, Noe_Msgbox.INFORMATION
+            Case Noe_Msgbox.OkOnlyExcl, Noe_Msgbox.OkOnlyCrit, Noe_Msgbox.OkOnlyInfo
                 cmdNo.Visible = False
                 CmdCancel.Visible = False
                 ' With Cancel hidden, Esc falls on Confirm, so pressing Esc on a simple message
@@ -35,10 +35,10 @@ Public Class frm_ST_MsgBox
                 CancelButton = CmdOk
                 ' Centring uses the outer form width, borders included, not ClientSize.
                 CmdOk.Left = (Me.Width - CmdOk.Width) / 2
-            ' The DEFAULT_ kinds keep all three buttons at their designer positions.
-            Case Noe_Msgbox.DEFAULT_THINKING
-            Case Noe_Msgbox.DEFAULT_ERRORS
-            Case Noe_Msgbox.DEFAULT_INFORMATION
+            ' The YesNo kinds keep all three buttons at their designer positions.
+            Case Noe_Msgbox.YesNoExcl
+            Case Noe_Msgbox.YesNoCrit
+            Case Noe_Msgbox.YesNoInfo
         End Select
 
     End Sub
