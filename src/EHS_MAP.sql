@@ -149,5 +149,5 @@ IF object_id('tempdb..' + @Name) IS NOT NULL EXEC ('DROP TABLE ' + @Name)
 GO
 
 -- The first user: code 1, password 1234 (ID_S is its encryption under PasEncript), every permission.
-INSERT INTO User_Setting (Code_User, Name_User, Pass, ID_S, EN_H, PLW, EN_R, BGN) VALUES (1, N'مدير', '', '@@ID_S_1234@@', '1111111111', '1111111111', '1111111111', 1)
+INSERT INTO User_Setting (Code_User, Name_User, Pass, ID_S, EN_H, PLW, EN_R, BGN) VALUES (1, N'مدير', '', 'EEC434D78AF6DA91', '1111111111', '1111111111', '1111111111', 1)
 GO

@@ -42,7 +42,8 @@ ErrorHandler:
         xErr = Err.Description
 
         If Err.Number = 5 And Left(Err.Description, 20) = "Cannot open database" Then
-            If MDL_Atach_DataBase(dbDataBase, xDbs_File, xDbs_Dir) Then GoTo OnError_Handler
+            ' The pool keeps the failed open for a while: cleared, the retry reaches the attached database.
+            If MDL_Atach_DataBase(dbDataBase, xDbs_File, xDbs_Dir) Then SqlConnection.ClearPool(Conect) : GoTo OnError_Handler
 
         End If
 
