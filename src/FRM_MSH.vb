@@ -45,12 +45,11 @@ Public Class frm_MSH
         Dim Str_Temp As String
 
         ' An empty StrFind entry marks a column that cannot be filtered in Where, such as the
-        ' order count, so the next entry is searched instead.
-        If StrFind(ComboBox1.SelectedIndex) = "" Then
-            Str_Temp = " And " & StrFind(ComboBox1.SelectedIndex + 1) & " Like '%" & Replace(TextBox1.Text, "'", "''") & "%'"
-        Else
-            Str_Temp = " And " & StrFind(ComboBox1.SelectedIndex) & " Like '%" & Replace(TextBox1.Text, "'", "''") & "%'"
-        End If
+        ' order count. The search list leaves it out, so from there on item i is entry i + 1.
+        Dim i As Integer = ComboBox1.SelectedIndex
+        Dim skip As Integer = Array.IndexOf(StrFind, "")
+        If skip > -1 And i >= skip Then i += 1
+        Str_Temp = " And " & StrFind(i) & " Like '%" & Replace(TextBox1.Text, "'", "''") & "%'"
 
         SMA(Str_Temp)
     End Sub

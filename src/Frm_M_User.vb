@@ -86,7 +86,7 @@ L0:     Call MDL_MSGX(Me, "L_Data_" & Me.Text, True, "")
             str = "Insert into User_Setting values(" & Val(txtCode.Text)
             str = str & ",'" & Replace(txtName.Text.Trim, "'", "''") & "'"
             str = str & ",'" & Mdl_EncryptStr(MeDate & txtPass1.Text, PasEncript) & "'"
-            str = str & ",'" & EN_H & "'"
+            str = str & ",'" & Mdl_EncryptStr(txtPass2.Text.Trim, PasEncript) & "'"
             str = str & ",'" & EN_H & "'"
             str = str & ",'" & EN_H & "'"
             str = str & ",'" & EN_H & "'"

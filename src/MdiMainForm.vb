@@ -216,7 +216,7 @@ Public Class MdiMainForm
             If MAP.Controls(i).Name = "TOCX_" & Code_T Then
                 zTablo = MAP.Controls(i)
                 zTablo.Z_ISSelect = Ocx_Tablo.Noe_Select.Khali
-                DEL_To_Map = -1
+                DEL_To_Map = Ocx_Tablo.Noe_Select.Khali
                 Exit Function
             End If
         Next
@@ -300,6 +300,7 @@ Public Class MdiMainForm
                     If MDL_MsgBox("اين تابلو در اين تاريخ رزرو شده است، آيا مايل به ثبت آن براي اين قرارداد هستيد؟", Noe_Msgbox.YesNoExcl, "") = vbYes Then
                         Noe = ADD_To_Map(Sender.Z_ID)
                     Else
+                        Noe = Ocx_Tablo.Noe_Select.Null_Noe
                     End If
                 End If
         End Select

@@ -39,7 +39,7 @@ Module MdlsDate
         Mah = Mdl_Date_Mah(Mah, True)
         Yaer = " سال " & ConvertNumber(Yaer, Exchange.None)
 
-        Mdl_Date_sale = rooz & Mah & Yaer
+        Mdl_Date_sale = rooz & " " & Mah & Yaer
     End Function
 
     Public Function Mdl_Date_Mah(ByVal Mah As Integer, ByVal is_Mah As Boolean)

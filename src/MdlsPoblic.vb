@@ -119,13 +119,13 @@ Module MdlsPoblic
     Public Sub MDL_Excell_Fill_Data(ByVal DGW As DataGridView)
 
         ' The grid is copied into a plain string table before the dialog opens. An empty grid
-        ' gives a zero-length table.
+        ' gives a zero-length table, and an empty (DBNull) cell an empty string.
         Dim Table As String(,) = New String(DGW.Rows.Count - 1, DGW.ColumnCount - 1) {}
         Dim X, Y As Integer
 
         For X = 0 To DGW.Rows.Count - 1
             For Y = 0 To DGW.ColumnCount - 1
-                Table(X, Y) = DGW.Rows(X).Cells(Y).Value
+                Table(X, Y) = MDL_Null_Load(DGW.Rows(X).Cells(Y).Value)
             Next Y
         Next X
 

@@ -37,10 +37,21 @@ Module MouseKeybord
         End If
     End Sub
 
+    ''' <summary>
+    ''' The named button wherever it sits on the form: the forms keep their buttons in a group box,
+    ''' out of reach of Controls(name). A missing one gives a control that can't take focus, so its
+    ''' branch is skipped.
+    ''' </summary>
+    Private Function HK_Cmd(ByVal MeForm As Control, ByVal cName As String) As Control
+        Dim Found() As Control = MeForm.Controls.Find(cName, True)
+        If Found.Length = 0 Then Return New Control
+        Return Found(0)
+    End Function
+
     Public Sub MDL_Hot_key(ByVal sender As Object, ByVal KeyCode As KeyEventArgs)
         oHK_Keycode = KeyCode.KeyCode
-        ' A form without one of the named buttons or handlers raises an error on the late-bound
-        ' access, and Resume Next skips it.
+        ' A form without one of the named handlers raises an error on the late-bound call, and
+        ' Resume Next skips it.
         On Error Resume Next
 
         ' A Ctrl press on its own returns before the Select.
@@ -50,8 +61,8 @@ Module MouseKeybord
             Case Is = Keys.S
                 ' Focus moves first so the control being edited loses focus before the click
                 ' handler runs.
-                If sender.Controls("cmdSave").CanFocus Then
-                    sender.Controls("cmdSave").Focus()
+                If HK_Cmd(sender, "cmdSave").CanFocus Then
+                    HK_Cmd(sender, "cmdSave").Focus()
                     ' The form must expose a handler with exactly this name. It is called
                     ' late-bound with Nothing as the event args.
                     Call sender.cmdSave_Click(sender, Nothing)
@@ -59,91 +70,91 @@ Module MouseKeybord
 
                 End If
             Case Is = Keys.A
-                If sender.Controls("CmdDeffult").CanFocus Then
-                    sender.Controls("CmdDeffult").Focus()
+                If HK_Cmd(sender, "CmdDeffult").CanFocus Then
+                    HK_Cmd(sender, "CmdDeffult").Focus()
                     Call sender.CmdDeffult_Click(sender, Nothing)
                 End If
 
             Case Is = Keys.M
-                If sender.Controls("CmdMore").CanFocus Then
-                    sender.Controls("CmdMore").Focus()
+                If HK_Cmd(sender, "CmdMore").CanFocus Then
+                    HK_Cmd(sender, "CmdMore").Focus()
                     Call sender.CmdMore_Click(sender, Nothing)
                 End If
             Case Is = Keys.N
-                If sender.Controls("cmdNew").CanFocus Then
-                    sender.Controls("cmdNew").Focus()
+                If HK_Cmd(sender, "cmdNew").CanFocus Then
+                    HK_Cmd(sender, "cmdNew").Focus()
                     Call sender.cmdnew_Click(sender, Nothing)
                 Else
-                    If sender.Controls("cmdSNew").CanFocus Then
-                        sender.Controls("cmdSNew").Focus()
+                    If HK_Cmd(sender, "cmdSNew").CanFocus Then
+                        HK_Cmd(sender, "cmdSNew").Focus()
                         Call sender.CmdSNew_Click(sender, Nothing)
                     End If
                     ' This is a separate If, so when both buttons can take focus both handlers
                     ' run, cmdSNew first.
-                    If sender.Controls("cmdNO").CanFocus Then
-                        sender.Controls("cmdNO").Focus()
+                    If HK_Cmd(sender, "cmdNO").CanFocus Then
+                        HK_Cmd(sender, "cmdNO").Focus()
                         Call sender.cmdNo_Click(sender, Nothing)
                     End If
                 End If
             Case Is = Keys.E
-                If sender.Controls("cmdEdit").CanFocus Then
-                    sender.Controls("cmdEdit").Focus()
+                If HK_Cmd(sender, "cmdEdit").CanFocus Then
+                    HK_Cmd(sender, "cmdEdit").Focus()
                     Call sender.cmdEdit_Click(sender, Nothing)
-                ElseIf sender.Controls("cmdSEdit").CanFocus Then
-                    sender.Controls("cmdSEdit").Focus()
+                ElseIf HK_Cmd(sender, "cmdSEdit").CanFocus Then
+                    HK_Cmd(sender, "cmdSEdit").Focus()
                     Call sender.cmdSedit_Click(sender, Nothing)
                 End If
 
             Case Is = Keys.D
-                If sender.Controls("cmdDelet").CanFocus Then
-                    sender.Controls("cmdDelet").Focus()
+                If HK_Cmd(sender, "cmdDelet").CanFocus Then
+                    HK_Cmd(sender, "cmdDelet").Focus()
                     Call sender.cmdDelet_Click(sender, Nothing)
-                ElseIf sender.Controls("cmdSDelete").CanFocus Then
-                    sender.Controls("cmdSDelete").Focus()
+                ElseIf HK_Cmd(sender, "cmdSDelete").CanFocus Then
+                    HK_Cmd(sender, "cmdSDelete").Focus()
                     Call sender.cmdSdelete_Click(sender, Nothing)
                 End If
             Case Is = Keys.Enter
 
                 ' All three checks run, so one Enter can fire Select, OK and Report in turn.
-                If sender.Controls("cmdSelect").CanFocus Then
-                    sender.Controls("cmdSelect").Focus()
+                If HK_Cmd(sender, "cmdSelect").CanFocus Then
+                    HK_Cmd(sender, "cmdSelect").Focus()
                     Call sender.cmdSelect_Click(sender, Nothing)
                 End If
 
-                If sender.Controls("cmdOK").CanFocus Then
-                    sender.Controls("cmdOK").Focus()
+                If HK_Cmd(sender, "cmdOK").CanFocus Then
+                    HK_Cmd(sender, "cmdOK").Focus()
                     Call sender.cmdOK_Click(sender, Nothing)
                 End If
 
-                If sender.Controls("CmdReport").CanFocus Then
-                    sender.Controls("CmdReport").Focus()
+                If HK_Cmd(sender, "CmdReport").CanFocus Then
+                    HK_Cmd(sender, "CmdReport").Focus()
                     Call sender.CmdReport_Click(sender, Nothing)
                 End If
             Case Is = Keys.P
-                If sender.Controls("cmdPrint").CanFocus Then
-                    sender.Controls("cmdPrint").Focus()
+                If HK_Cmd(sender, "cmdPrint").CanFocus Then
+                    HK_Cmd(sender, "cmdPrint").Focus()
                     Call sender.cmdPrint_Click(sender, Nothing)
                 End If
             Case Is = Keys.F
-                If sender.Controls("cmdFind").CanFocus Then
-                    sender.Controls("cmdFind").Focus()
+                If HK_Cmd(sender, "cmdFind").CanFocus Then
+                    HK_Cmd(sender, "cmdFind").Focus()
                     Call sender.cmdFind_Click(sender, Nothing)
                 End If
             Case Is = Keys.K
-                If sender.Controls("cmdKardex").CanFocus Then
-                    sender.Controls("cmdKardex").Focus()
+                If HK_Cmd(sender, "cmdKardex").CanFocus Then
+                    HK_Cmd(sender, "cmdKardex").Focus()
                     Call sender.cmdKardex_Click(sender, Nothing)
                 End If
             Case Is = Keys.Back
-                If sender.Controls("cmdPer").CanFocus Then
-                    sender.Controls("cmdPer").Focus()
+                If HK_Cmd(sender, "cmdPer").CanFocus Then
+                    HK_Cmd(sender, "cmdPer").Focus()
                     Call sender.cmdPer_Click(sender, Nothing)
                 End If
             Case Is = Keys.F12
-                If sender.Controls("cmdExit").CanFocus Then
-                    sender.Controls("cmdExit").Focus()
-                    Call sender.cmdExit_Click(sender, Nothing)
-                End If
+                ' F12 does what Esc does (the exit buttons' tooltip says "(Esc) - (F12)"): it clicks
+                ' the form's CancelButton, which most forms close through by its DialogResult, with
+                ' no cmdExit_Click to call.
+                sender.CancelButton.PerformClick()
         End Select
 
     End Sub

@@ -70,6 +70,7 @@ Public Class Z_Taghvim
                 End If
                 ' Cleared first so a tile given a new date drops the old occasion.
                 zTooltTip = ""
+                ToltHelp.RemoveAll()
                 Dim tatil As Integer
                 Dim Noetatil As Integer
                 ' AND binds before OR, so a row matches either a Persian month/day with Noe_STG 0

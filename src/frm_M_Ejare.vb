@@ -102,7 +102,7 @@ Public Class frm_M_Ejare
         If Items.Length > 0 Then
             Dim Str_Sql As String = ""
             For I As Integer = 0 To Items.Length - 1
-                Str_Sql &= "INSERT INTO " & Name_TMP_Data & "(Code_T) values (" & Items(I) & " )" & vbCrLf
+                Str_Sql &= "INSERT INTO " & Name_TMP_Data & "(Code_T,Date_TJ) values (" & Items(I) & ",'" & Z_Date2.z_Text & "' )" & vbCrLf
             Next
             If Mdl_DB_Sql_Command(Me, Con, Str_Sql, True, "") = True Then
                 Call SMA()

@@ -104,13 +104,13 @@ Public Class frm_Taghvim
     End Sub
 
     Private Sub cmdPer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPer.Click
-        MahDate = DateAdd(DateInterval.Month, -1, MahDate)
+        MahDate = Pdate.AddMonths(MahDate, -1)
         Dim x As String = Mdl_Date_Load(MahDate)
         L_Data(x)
     End Sub
 
     Private Sub cmdNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNext.Click
-        MahDate = DateAdd(DateInterval.Month, 1, MahDate)
+        MahDate = Pdate.AddMonths(MahDate, 1)
         Dim x As String = Mdl_Date_Load(MahDate)
         L_Data(x)
     End Sub

@@ -48,7 +48,7 @@ Namespace Stimulsoft.Report.Viewer
             End Set
         End Property
 
-        ''' <summary>The columns of each table share the page's width.</summary>
+        ''' <summary>The columns of each table narrower than the page widen to fill it.</summary>
         Public Sub SetZoomPageWidth()
             Page.PageWidth = True
         End Sub
@@ -93,7 +93,8 @@ Namespace Stimulsoft.Report.Viewer
             End Get
         End Property
 
-        ' The widest text of each column, then, for page width, all columns scaled to the page.
+        ' The widest text of each column, then, for page width, a narrower table widened to the page
+        ' (a wider one keeps its widths and scrolls, so no text is cut).
         Private Sub Arrange()
             xWidths.Clear()
             Dim usable As Integer = Math.Max(100, ClientSize.Width - 2 * Edge)
@@ -112,7 +113,7 @@ Namespace Stimulsoft.Report.Viewer
                     For Each x As Integer In w
                         total += x
                     Next
-                    If xPageWidth AndAlso total > 0 Then
+                    If xPageWidth AndAlso total > 0 AndAlso total < usable Then
                         For i As Integer = 0 To w.Length - 1
                             w(i) = CInt(Math.Floor(w(i) * usable / total))
                         Next
@@ -124,6 +125,8 @@ Namespace Stimulsoft.Report.Viewer
                 Next
             End Using
             AutoScrollMinSize = New Size(widest + 2 * Edge, height + Edge)
+            ' Laid out right to left, the page opens at its right edge.
+            AutoScrollPosition = New Point(AutoScrollMinSize.Width, -AutoScrollPosition.Y)
             Invalidate()
         End Sub
 

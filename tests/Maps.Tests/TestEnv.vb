@@ -73,7 +73,7 @@ Public Module TestEnv
     ''' confirmed, an error window recorded and closed.
     ''' </summary>
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse.ToList
             If Not f.Visible OrElse Not f.Modal Then Continue For
             If TypeOf f Is frm_ST_MsgBox Then Messages.Add(CType(f, frm_ST_MsgBox).Label1.Text)
             If TypeOf f Is frm_ST_Err Then Errors.Add(ErrTXT & " | " & ErrObJ.Description)
@@ -93,6 +93,7 @@ Public Module TestEnv
 
     ''' <summary>Starts a new stand-in with an empty catalog, so the program attaches its database.</summary>
     Public Sub StartServer()
+        If Server Is Nothing Then AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() StopServer()
         StopServer()
         Dim l As New TcpListener(IPAddress.Loopback, 0)
         l.Start()
