@@ -123,6 +123,10 @@ Public Class frm_Select
         If e.KeyCode = 46 Then
             TextBox1.Clear()
         End If
+        ' Enter picks the highlighted row here, before the grid moves its current row down on it.
+        If e.KeyCode = Keys.Enter Then
+            CmdSelect_Click(CmdSelect, Nothing)
+        End If
     End Sub
 
     Private Sub DGW_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DGW.KeyPress
@@ -134,10 +138,6 @@ Public Class frm_Select
         ' these appends can go past 8 characters.
         If Char.IsLetterOrDigit(e.KeyChar) = True Then
             TextBox1.Text += e.KeyChar.ToString
-        End If
-
-        If e.KeyChar = Chr(13) Then
-            CmdSelect_Click(CmdSelect, Nothing)
         End If
     End Sub
 

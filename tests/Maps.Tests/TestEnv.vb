@@ -23,15 +23,19 @@ Public Module TestEnv
     Private Server As Process
     Private Port As Integer
     Private ReadOnly Answers As New List(Of Func(Of Form, Boolean))
-    Private ReadOnly Work As New BlockingCollection(Of Action)
+    Private Work As New BlockingCollection(Of Action)
     Private UiThread As Thread
 
-    ''' <summary>Runs the action on the one WinForms thread and hands its failure back.</summary>
+    ''' <summary>
+    ''' Runs the action on the one WinForms thread and hands its failure back. A window that nobody
+    ''' answers blocks that thread: after three minutes the test fails and the next gets a new thread.
+    ''' </summary>
     Public Sub Ui(ByVal act As Action)
         If Thread.CurrentThread Is UiThread Then act() : Exit Sub
         If UiThread Is Nothing Then
+            Dim queue = Work
             UiThread = New Thread(Sub()
-                                      For Each a In Work.GetConsumingEnumerable()
+                                      For Each a In queue.GetConsumingEnumerable()
                                           a()
                                       Next
                                   End Sub)
@@ -40,22 +44,26 @@ Public Module TestEnv
             UiThread.Start()
         End If
         Dim failure As Exception = Nothing
-        Using done As New ManualResetEventSlim
-            Work.Add(Sub()
-                         Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
-                         AddHandler t.Tick, AddressOf AnswerDialogs
-                         t.Start()
-                         Try
-                             act()
-                         Catch ex As Exception
-                             failure = ex
-                         Finally
-                             t.Dispose()
-                             done.Set()
-                         End Try
-                     End Sub)
-            done.Wait()
-        End Using
+        Dim done As New ManualResetEventSlim
+        Work.Add(Sub()
+                     Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
+                     AddHandler t.Tick, AddressOf AnswerDialogs
+                     t.Start()
+                     Try
+                         act()
+                     Catch ex As Exception
+                         failure = ex
+                     Finally
+                         t.Dispose()
+                         done.Set()
+                     End Try
+                 End Sub)
+        If Not done.Wait(TimeSpan.FromMinutes(3)) Then
+            Work.CompleteAdding()
+            Work = New BlockingCollection(Of Action)
+            UiThread = Nothing
+            Throw New TimeoutException("a window of the program was left open")
+        End If
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
@@ -136,6 +144,7 @@ Public Module TestEnv
     ''' </summary>
     Public Sub NewDatabase()
         Messages.Clear()
+        Answers.Clear()
         Errors.Clear()
         Ui(Sub()
                If Con IsNot Nothing Then Con.Close()
