@@ -3,11 +3,6 @@ Imports System.Reflection
 ''' <summary>Jobs 13 to 15 (issue 12): the backup, the calendar and its occasions, the exit and the shortcut keys.</summary>
 Public Class CalendarTests
 
-    ''' <summary>Raises a control's event through its protected On... method, as Windows would.</summary>
-    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
-    End Sub
-
     Private Shared Sub Press(ByVal f As Form, ByVal k As Keys)
         Raise(f, "OnKeyDown", New KeyEventArgs(k))
     End Sub

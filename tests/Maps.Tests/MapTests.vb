@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>Issue 7: the map's markers, zoom and pan, filter and reservations, board panel and orders chosen on it.</summary>
 Public Class MapTests
 
@@ -24,11 +22,6 @@ Public Class MapTests
     Private Shared Function Marker(ByVal f As MdiMainForm, ByVal code As Long) As Ocx_Tablo
         Return CType(f.MAP.Controls("TOCX_" & code), Ocx_Tablo)
     End Function
-
-    ''' <summary>Raises a control's event as the mouse or keyboard would (OnClick, OnDoubleClick, OnKeyDown ...).</summary>
-    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, Optional ByVal e As EventArgs = Nothing)
-        GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {If(e, EventArgs.Empty)})
-    End Sub
 
     Private Shared Sub DoubleClick(ByVal f As MdiMainForm, ByVal ParamArray codes() As Long)
         For Each c In codes

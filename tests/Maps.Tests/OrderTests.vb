@@ -57,10 +57,6 @@ Public Class OrderTests
                                 End Sub)
     End Sub
 
-    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String)
-        GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-    End Sub
-
     Private Shared Function TempTable(ByVal f As frm_M_Ejare) As String
         Return CStr(GetType(frm_M_Ejare).GetField("Name_TMP_Data", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
     End Function

@@ -99,6 +99,11 @@ Public Module TestEnv
         Next
     End Sub
 
+    ''' <summary>Raises a control's event as the mouse or keyboard would (OnClick, OnDoubleClick, OnKeyDown ...).</summary>
+    Public Sub Raise(ByVal c As Control, ByVal onEvent As String, Optional ByVal e As EventArgs = Nothing)
+        GetType(Control).GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {If(e, EventArgs.Empty)})
+    End Sub
+
     ''' <summary>Starts a new stand-in with an empty catalog, so the program attaches its database.</summary>
     Public Sub StartServer()
         If Server Is Nothing Then AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() StopServer()
