@@ -102,7 +102,8 @@ Public Class frm_M_Ejare
         If Items.Length > 0 Then
             Dim Str_Sql As String = ""
             For I As Integer = 0 To Items.Length - 1
-                Str_Sql &= "INSERT INTO " & Name_TMP_Data & "(Code_T,Date_TJ) values (" & Items(I) & ",'" & Z_Date2.z_Text & "' )" & vbCrLf
+                ' A board already in the order being edited keeps its install date; a new one gets today's, set by Empty.
+                Str_Sql &= "INSERT INTO " & Name_TMP_Data & "(Code_T,Date_TJ) Select " & Items(I) & ",COALESCE((Select Date_TJ From M_Ejare_D Where Code_E = " & Code_Item & " And Code_T = " & Items(I) & "),'" & Z_Date2.z_Text & "')" & vbCrLf
             Next
             If Mdl_DB_Sql_Command(Me, Con, Str_Sql, True, "") = True Then
                 Call SMA()

@@ -8,6 +8,9 @@ Public Class frm_ST_Taghvim
     '----------------------------------
     
     Dim EditMode As Boolean = False
+    Private Sub frm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+        If e.Control = True Or e.KeyCode = Keys.F12 Then MDL_Hot_key(Me, e)
+    End Sub
     Private Sub frmClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Call Mdl_FrmClosing(Me, Nothing)
     End Sub

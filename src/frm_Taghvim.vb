@@ -103,7 +103,7 @@ Public Class frm_Taghvim
         sender.BackColor = Color.Red
     End Sub
 
-    Private Sub cmdPer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPer.Click
+    Public Sub cmdPer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPer.Click
         MahDate = Pdate.AddMonths(MahDate, -1)
         Dim x As String = Mdl_Date_Load(MahDate)
         L_Data(x)

@@ -236,7 +236,7 @@ Public Class CalendarTests
         Login()
         Answer(Of frm_ST_Taghvim)(Sub(f)
                                       f.txtMatn.Text = "جديد"
-                                      f.CmdSave_Click(Nothing, Nothing)
+                                      Press(f, Keys.Control Or Keys.S)
                                   End Sub)
         Answer(Of frm_ST_Taghvim)(Sub(f)
                                       f.txtMatn.Text = "ويرايش"
@@ -255,8 +255,15 @@ Public Class CalendarTests
                seen.Add(CStr(Sql("Select count(*) From ST_Taghvim")))
                Press(l, Keys.F12)
            End Sub)
+        ' Ctrl+Backspace on the calendar shows the previous month.
+        Answer(Of frm_Taghvim)(Sub(f)
+                                   Press(f, Keys.Control Or Keys.Back)
+                                   seen.Add(f.Text)
+                                   f.CmdExit.PerformClick()
+                               End Sub)
+        Ui(Sub() MDL_Taghvim(Nothing, "1390/05/15"))
         Assert.Empty(Errors)
-        Assert.Equal({"جديد", "ويرايش", "0"}, seen)
+        Assert.Equal({"جديد", "ويرايش", "0", "تقويم بانكي - تير 1390"}, seen)
         Assert.True(l.IsDisposed)
     End Sub
 

@@ -221,6 +221,7 @@ Public Class MapTests
         Ui(Sub()
                Dim f = Main()
                OrderOnMap(f, Nothing, 1, 3)
+               Sql("Update M_Ejare_D Set Date_TJ = '1390/01/05' Where Code_T = 1")
                Answer(Of frm_MSH)(Sub(m) m.cmdEMap.PerformClick())
                f.اجارهتابلوToolStripMenuItem.PerformClick()
                Assert.Equal(1, f.TabControl1.SelectedIndex)
@@ -229,6 +230,8 @@ Public Class MapTests
                SaveOrder(f)
                Assert.Equal("1", Rows("Select Code_E From M_Ejare"))
                Assert.Equal("1,2", Rows("Select Code_T From M_Ejare_D Where Code_E = 1 Order By Code_T"))
+               ' The board kept in the order keeps its install date; the one added gets today's.
+               Assert.Equal("1390/01/05," & MeDate, Rows("Select Date_TJ From M_Ejare_D Where Code_E = 1 Order By Code_T"))
                Assert.Equal(0, f.LST_Select.Items.Count)
                Assert.Empty(Errors)
                f.Dispose()
