@@ -395,6 +395,7 @@ L2:     Mdl_MSGX(Me, "SMA_" & Me.Text, True, "")
     End Sub
     Private Sub cmdEMap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEMap.Click
         Dim R_Data As New DataSet
+        If DGW.RowCount = 0 Then Exit Sub
 
         MdiMainForm.TabControl1.SelectTab(1)
         MdiMainForm.CmdNew_Click(MdiMainForm.CmdNew, e)

@@ -15,7 +15,7 @@ Public Class frm_M_User
     End Sub
     Private Sub Frm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         If Not Mdl_User_Level(Noe_User_Level.F_User) Then Me.Close()
-        If TableCode > 0 Then
+        If Val(TableCode) > 0 Then
             Call L_data()
         Else
             txtCode.Text = Mdl_DB_Max_Data(Me, Con, "User_Setting", "Code_User", 1)

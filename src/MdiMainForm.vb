@@ -253,7 +253,7 @@ Public Class MdiMainForm
         Dim Code() As Long
         Dim FRM As New frm_M_Ejare
         If LST_Select.Items.Count = 0 Then Exit Sub
-        ReDim Code(LST_Select.Items.Count)
+        ReDim Code(LST_Select.Items.Count - 1)
         For i = 0 To LST_Select.Items.Count - 1
             Code(i) = Val(Mid(LST_Select.Items(i), 14))
         Next

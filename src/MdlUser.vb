@@ -64,7 +64,7 @@ Module MdlUser
         ' xLevel is a run of 3-character form ids. For example, a length of 9 gives Count_Obj = 2
         ' and ids at positions 1, 4 and 7.
         Dim Count_Obj As Integer = (Len(xLevel) / 3) - 1
-        If Count_Obj > 0 Then
+        If Count_Obj >= 0 Then
             ReDim SC_ZObU(Count_Obj)
             SC_ZObU(0) = Mid(xLevel, 1, 3)
             For O As Integer = 1 To Count_Obj

@@ -59,11 +59,9 @@ Module MdlsBackUP
 
                 If zIs_ZipBack Then
 
-                    ' The archive is written beside the backup as <name>.EBF. The raw backup is
-                    ' then deleted, so only the archive remains.
-                    Mdl_Zip(Pa, Filename, Zip_Pass, False)
-
-                    Kill(Sdialog.FileName)
+                    ' The archive is written beside the backup as <name>.EBF, AES-256 encrypted.
+                    ' Only once it is written is the raw backup deleted, so only the archive remains.
+                    If Mdl_Zip(Pa, Filename, Zip_Pass, True) Then Kill(Sdialog.FileName)
 
                 End If
 
@@ -216,9 +214,10 @@ AlliError:
 
                 fz.Save(cPatch & "\" & cName & ".EBF")
             End Using
+            Return True
 
         Catch ee As Exception
-
+            MDL_MsgBox(ee.Message, Noe_Msgbox.OkOnlyInfo, "")
         End Try
 
 

@@ -79,7 +79,7 @@ Module MdlsPoblic
                 End If
             Next
             ' Each item adds a trailing cMid, so the last one is cut off here.
-            uAccnt = Mid(uAccnt, 1, uAccnt.Length - cMid.Length)
+            If uAccnt IsNot Nothing Then uAccnt = Mid(uAccnt, 1, uAccnt.Length - cMid.Length)
         End If
         Return uAccnt
     End Function

@@ -50,7 +50,7 @@ Module MdlsShorcut
             .Name = bShort.Name
             .UseVisualStyleBackColor = My.Settings.cmd_Visual_Style
             .FlatStyle = Windows.Forms.FlatStyle.Flat
-            .BackColor = xShort.cColor
+            .BackColor = bShort.cColor
             .Top = bShort.cTop
             .Left = bShort.cLeft
             .Text = bShort.Caption
@@ -104,7 +104,7 @@ Module MdlsShorcut
         If Mdl_DB_Sql_Command(Meform, Con, "delete from User_ShortCut Where Code_User = '" & cUser & "'", True, "") Then
 
             For i As Integer = 1 To UBound(zShort)
-                If zShort(i).Name > 0 Then
+                If Len(zShort(i).Name) > 0 Then
                     ' Single quotes in the text fields are doubled so they stay inside the SQL
                     ' literals.
                     CoStri &= vbCrLf & " insert into User_ShortCut (Code_User,USH_Name,cWidth,cHeight,cTop,cLeft,cColor,HotKey,Caption,Operation) values (" & cUser & ",'" & Replace(zShort(i).Name, "'", "''") & "'," & zShort(i).cWidth & "," & zShort(i).cHeight & "," & zShort(i).cTop & "," & zShort(i).cLeft & "," & System.Drawing.ColorTranslator.ToWin32(zShort(i).cColor) & ",'" & Replace(zShort(i).HotKey, "'", "''") & "','" & Replace(zShort(i).Caption, "'", "''") & "','" & Replace(zShort(i).Operation, "'", "''") & "')"
@@ -113,6 +113,8 @@ Module MdlsShorcut
 
             If Not Mdl_DB_Sql_Command(Meform, Con, CoStri, True, "") Then Exit Function
 
+        Else
+            Exit Function
         End If
 
         Return True

@@ -215,6 +215,7 @@ pass1:
             Dim ctrl = Me.Controls(i)
             If Mid(ctrl.name, 1, 5) = "TOCX_" Then
                 Me.Controls.Remove(ctrl)
+                ctrl.Dispose()
                 GoTo pass1
             End If
         Next
@@ -287,6 +288,7 @@ pass1:
             Dim ctrl = Me.Controls(i)
             If Mid(ctrl.name, 1, 5) = "TOCX_" Then
                 Me.Controls.Remove(ctrl)
+                ctrl.Dispose()
                 GoTo pass1
             End If
         Next

@@ -68,18 +68,22 @@ Module Mdls_Update
         End If
         ' This must equal the newest block's date, or that block runs again at every startup.
         Dates_ = "1390/05/15"
-        Thisver = Replace(My.Application.Info.Version.ToString, ".", "")
-        Select Case Ver_
-            Case Is > Thisver
+        ' UPV12 keeps the version with its dots and is compared part by part; a value stored
+        ' without dots cannot be read as a version and counts as older.
+        Thisver = My.Application.Info.Version.ToString
+        Dim Stored As Version = Nothing
+        Version.TryParse(Ver_, Stored)
+        Select Case If(Stored, New Version).CompareTo(My.Application.Info.Version)
+            Case Is > 0
                 ' Main sets Isme True, so no prompt appears on that path.
                 If Isme = False Then
                     If MDL_MsgBox("نسخه نرم افزار شما قديمي تر از بانك اطلاعاتي شماست آيا ادامه مي دهيد؟", Noe_Msgbox.YesNoExcl, "اخطار نسخه نرم افزار") <> MsgBoxResult.Yes Then
                         End
                     End If
                 End If
-            Case Is < Thisver
+            Case Is < 0
                 Mdl_DB_Sql_Command(frm_ST_LOAD, Con, "Update Setting Set UPD11 ='" & Replace(Mdl_EncryptStr(Dates_, Update_Enc), "'", "''") & "',Date_Set = GETDATE(),UPV12 = '" & Replace(Mdl_EncryptStr(Thisver, Update_Enc), "'", "''") & "' ", True, "")
-            Case Is = Thisver
+            Case 0
                 ' With the same version, only the upgrade date is written.
                 Mdl_DB_Sql_Command(frm_ST_LOAD, Con, "Update Setting Set UPD11 ='" & Replace(Mdl_EncryptStr(Dates_, Update_Enc), "'", "''") & "' ", True, "")
         End Select

@@ -283,7 +283,7 @@ Public Class frm_M_E_Report
         sqlSL1 &= " Inner Join M_Moshtary On M_Ejare.Code_MS = M_Moshtary.Code_MS "
         sqlSL1 &= " Left Join M_Ejare_D On M_Ejare.Code_E = M_Ejare_D.Code_E "
         ' Orders whose code is zero or less are left out.
-        sqlSL1 &= " Where M_Ejare.Code_E > 0 "
+        sqlSL1 &= " Where M_Ejare.Code_E > 0 " & TMP_Where
         ' Every column that is not aggregated is listed here so that Count can be used. Because of
         ' the Left Join, an order with no boards still appears, with a count of 0, since Count of
         ' a column skips NULLs.
@@ -304,9 +304,9 @@ Public Class frm_M_E_Report
         ' If this command fails, nothing has been created yet. If the next line fails, the first
         ' view stays, because Exit Sub skips the drops below.
         If Mdl_DB_Sql_Command(Me, Con, " Create View " & sqlTMP_View_Name & " AS " & sqlSL1, True, "") = False Then Exit Sub
-        ' The filter fragments are appended only to the board view, after its "Where
-        ' M_Tablo.Code_T > 0". That is why every fragment begins with AND and may refer to
-        ' M_Ejare, which sqlSL2 joins. TableName is appended last, as it stands.
+        ' The filter fragments are appended to both views, after their Where. That is why every
+        ' fragment begins with AND and refers to M_Ejare, which both select from. TableName, which
+        ' refers to M_Tablo, is appended to the board view only, last, as it stands.
         If Mdl_DB_Sql_Command(Me, Con, " Create View " & sqlTMP_Table_Name & " AS " & sqlSL2 & TMP_Where & TableName, True, "") = False Then Exit Sub
 
         Dim Rpt_DataSet As New DataSet

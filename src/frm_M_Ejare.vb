@@ -342,11 +342,11 @@ L0:
         ' TableCode. Editing the request number therefore moves the boards to the new code. The
         ' inner join on M_Tablo drops temp rows whose board no longer exists.
         Str_INQuery = "INSERT INTO M_Ejare_D (Code_E, Code_T,Date_Tj) Select " & Val(txtCode.Text) & ", FF.Code_T,FF.Date_Tj From " & Name_TMP_Data & " FF Inner Join M_Tablo On FF.Code_T = M_Tablo.Code_T "
-        ' The delete is sent as its own command before the header and detail batch, so if the next
-        ' command fails this request is left with no detail rows.
-        If Mdl_DB_Sql_Command(Me, Con, Str_DelQuery, True, "") = False Then Exit Function
+        ' The delete is sent as its own command before the header and detail batch. Both run in one
+        ' transaction, so if the next command fails the delete is rolled back with it.
+        If Mdl_DB_Sql_Command(Me, Con, "SET XACT_ABORT ON BEGIN TRAN " & Str_DelQuery, True, "") = False Then Exit Function
         ' The header write and the detail insert travel in one batch.
-        If Mdl_DB_Sql_Command(Me, Con, UpQuery & vbCrLf & Str_INQuery, True, "") = False Then Exit Function
+        If Mdl_DB_Sql_Command(Me, Con, UpQuery & vbCrLf & Str_INQuery & vbCrLf & "COMMIT TRAN", True, "") = False Then Exit Function
         ' Without an image SaveImage is not called, so an update leaves the stored PIC unchanged.
         If PicBox.Image IsNot Nothing Then
             SaveImage(Val(txtCode.Text), PicBox.Image)

@@ -44,7 +44,7 @@ Public Class frm_M_Sabt
 
         ' A positive TableCode opens the stored record for editing; otherwise saving adds a new
         ' row.
-        If TableCode > 0 Then Call L_data()
+        If Val(TableCode) > 0 Then Call L_data()
     End Sub
 
     ''' <summary>
@@ -131,9 +131,9 @@ Pro_Err:
     End Sub
 
     Public Sub CmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
-        ' This runs before the empty check and in both modes, so any stored row with the same
-        ' Code_T stops the save.
-        If MDL_DB_Find_Data(Me, Con, "Select Code_T From " & TableName & " Where Code_T =" & Val(Z_S_Kala.z_ID)) <> Nothing Then
+        ' This runs before the empty check and in both modes, so any other stored row with the
+        ' same Code_T stops the save; the row being edited is left out.
+        If MDL_DB_Find_Data(Me, Con, "Select Code_T From " & TableName & " Where Code_T =" & Val(Z_S_Kala.z_ID) & " And ID_FF <> " & Val(TableCode)) <> Nothing Then
             MDL_MsgBox("اين تابلو قبلا انتخاب شده است", MdlsMsgBox.Noe_Msgbox.OkOnlyInfo, "")
             Exit Sub
 

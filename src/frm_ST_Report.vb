@@ -29,7 +29,7 @@ Public Class frm_ST_Report
         Me.Close()
     End Sub
     Private Sub Frm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        ' Data is registered before L_Data, whose index change triggers the first render.
+        ' Loading a template clears the registered data, so Load_RPT registers it again after each load.
         Me.StiReport.RegData(Rpt_Dataset)
         L_Data()
     End Sub
@@ -58,6 +58,7 @@ Public Class frm_ST_Report
     Public Sub Load_RPT(ByVal Name_RPT As String)
         On Error GoTo L0
         StiReport.Load(Name_RPT)
+        StiReport.RegData(Rpt_Dataset)
         StiReport.Render()
         StiViewer.Report = StiReport
         StiViewer.SetZoomPageWidth()

@@ -33,7 +33,7 @@ Public Class frm_ST_Taghvim
         Z_Date1.z_Text = TableName
         ' Only a positive code loads an existing row. Otherwise EditMode stays False and saving
         ' inserts.
-        If TableCode > 0 Then L_data()
+        If Val(TableCode) > 0 Then L_data()
     End Sub
 
     ''' <summary>

@@ -11,7 +11,7 @@ Public NotInheritable Class frm_Splash
 #Region " Private Methods "
 
     Private Sub Splash_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        MdiMainForm.Show()
+        If Me.DialogResult = Windows.Forms.DialogResult.Yes Then MdiMainForm.Show()
     End Sub
 
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -52,7 +52,9 @@ Public NotInheritable Class frm_Splash
         End If
         ' Stays disabled on success so the check cannot run twice.
         Me.cmdOK.Enabled = False
-        If Mdl_UserCheck(Me, CLng(Me.TextBoxUsername.Text), Me.TextBoxPassword.Text) = True Then
+        ' A user code that is not a number matches no user.
+        Dim Code As Long
+        If Long.TryParse(Me.TextBoxUsername.Text, Code) AndAlso Mdl_UserCheck(Me, Code, Me.TextBoxPassword.Text) = True Then
             Me.lbl_Bar.Visible = True
             Me.lbl_Bar.Text = "در حال بارگذاري نرم افزار . . ."
             Me.Timer2.Enabled = True

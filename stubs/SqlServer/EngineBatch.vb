@@ -171,7 +171,8 @@ Partial Friend Class Batch
             Case "BACKUP" : Backup(a, b)
             Case "USE" : Sess.Use(ObjName(a + 1, Nothing))
             Case "RETURN" : Returned = True
-            Case "PRINT", "BEGIN", "COMMIT", "ROLLBACK"
+            Case "PRINT"
+            Case "BEGIN", "COMMIT", "ROLLBACK" : Sess.Tran(Verb)
             Case Else
                 If T(a).IsName Then CallProc(a, b) Else Throw Syntax(a)
         End Select

@@ -9,6 +9,7 @@ Public Class Session
     Private Conn As SqliteConnection
     Private DbName As String
     Private DbFile As String   ' Nothing for master, which is the catalog itself
+    Private InTran As Boolean  ' a BEGIN TRAN not yet committed or rolled back
 
     Public Sub New(catalog As Catalog, database As String)
         Cat = catalog
@@ -79,6 +80,8 @@ Public Class Session
             Call New Batch(Me, sql, scope, results).Run()
         Catch ex As SqlServerException
             ex.Done.AddRange(results)
+            ' Every error ends the batch and, as under SET XACT_ABORT ON, rolls back an open transaction.
+            If InTran Then Tran("ROLLBACK")
             Throw
         End Try
         Return results
@@ -109,6 +112,11 @@ Public Class Session
         Next
         Return cmd
     End Function
+
+    ''' <summary>BEGIN TRAN, COMMIT or ROLLBACK; no nesting.</summary>
+    Friend Sub Tran(verb As String)
+        If (verb = "BEGIN") <> InTran Then Exec(verb) : InTran = Not InTran
+    End Sub
 
     Friend Function Exec(sql As String, ParamArray args() As Object) As Integer
         Using cmd = Raw(sql, args)

@@ -20,7 +20,7 @@ Namespace Stimulsoft.Report
     End Enum
 
     ''' <summary>
-    ''' Keeps the registered data across Load; Render lays out every table of that data (its column
+    ''' Load starts a new report and drops the registered data; Render lays out every table of that data (its column
     ''' names and rows as text); Show and Design open plain windows.
     ''' </summary>
     Public Class StiReport
@@ -52,7 +52,7 @@ Namespace Stimulsoft.Report
             If data IsNot Nothing Then xData.Add(data)
         End Sub
 
-        ''' <summary>Reads the template's description and alias; the registered data stays.</summary>
+        ''' <summary>Reads the template's description and alias; the registered data is dropped.</summary>
         Public Sub Load(ByVal path As String)
             Dim doc As New XmlDocument
             doc.Load(path)
@@ -60,6 +60,7 @@ Namespace Stimulsoft.Report
             xTemplateText = File.ReadAllText(path)
             ReportDescription = NodeText(doc, "ReportDescription")
             ReportAlias = NodeText(doc, "ReportAlias")
+            xData.Clear()
             xRendered.Clear()
         End Sub
 

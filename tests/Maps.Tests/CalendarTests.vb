@@ -155,7 +155,7 @@ Public Class CalendarTests
         Sql("Insert into ST_Taghvim(Noe_STG,Date_STG,Noe_Tatil,Matn) values(0,'01/01',0,N'نوروز')")
         Dim results As New List(Of String)
         Ui(Sub()
-               Dim f As New frm_ST_Taghvim With {.TableCode = Nothing}
+               Dim f As New frm_ST_Taghvim With {.TableCode = ""}
                f.Show()
                f.Z_Date1.z_Text = "1999/01/01"
                f.CmdSave_Click(Nothing, Nothing)
@@ -179,6 +179,15 @@ Public Class CalendarTests
         Assert.Equal({"True|None", "None", "Yes", "Yes"}, results)
         Assert.Equal({"اين تاريخ قبلا ذخيره شده است" & vbCrLf & "نوروز"}, Messages.Skip(1))
         Assert.Equal(2, CInt(Sql("Select count(*) From ST_Taghvim")))
+    End Sub
+
+    ''' <summary>The backup menu's save dialog answered with this file.</summary>
+    Private Shared Sub BackUpTo(ByVal file As String)
+        Answer(Of Form)(Sub(f)
+                            f.Controls.OfType(Of ComboBox).Single(Function(c) c.Text.StartsWith("EHS_MAP")).Text = file
+                            f.Controls.OfType(Of Button).Single(Function(b) b.Text = "Save").PerformClick()
+                        End Sub)
+        Ui(Sub() MDL_Back_Data(db_Name))
     End Sub
 
     <Fact>
@@ -211,6 +220,24 @@ Public Class CalendarTests
         Ui(Sub() MDL_Back_Data(db_Name))
         Assert.Empty(Messages)
         Assert.False(IO.File.Exists(target))
+        ' Zipped: an AES-256 archive beside it, and the backup itself deleted.
+        zIs_ZipBack = True
+        Try
+            BackUpTo(target)
+            Assert.False(IO.File.Exists(target))
+            Using z = Ionic.Zip.ZipFile.Read(target & ".EBF")
+                Assert.Equal(Ionic.Zip.EncryptionAlgorithm.WinZipAes256, z.Entries(0).Encryption)
+            End Using
+            ' An archive that can't be written keeps the backup, and says why before the end.
+            IO.File.Delete(target & ".EBF")
+            IO.Directory.CreateDirectory(target & ".EBF")
+            Messages.Clear()
+            BackUpTo(target)
+            Assert.True(IO.File.Exists(target))
+            Assert.Equal(2, Messages.Count)
+        Finally
+            zIs_ZipBack = False
+        End Try
     End Sub
 
     <Fact>

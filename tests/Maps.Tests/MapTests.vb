@@ -79,7 +79,9 @@ Public Class MapTests
                Assert.Equal(Ocx_Tablo.Noe_Select.Khali, Marker(f, 3).Z_ISSelect)
                ' An archived board leaves the map and a new one comes on it at the next refresh.
                Sql("Update M_Tablo Set BGN = 2 Where Code_T = 3;Insert into M_Tablo values(4,2,1,2,1,'Board four',100,1100,1,1)")
+               Dim old = Marker(f, 1)
                f.cmdRefresh.PerformClick()
+               Assert.True(old.IsDisposed)
                Assert.Null(Marker(f, 3))
                Assert.Equal(CInt(1100 * z), Marker(f, 4).Top)
                Assert.Empty(Errors)
@@ -193,15 +195,17 @@ Public Class MapTests
                DoubleClick(f, 1, 3)
                Assert.Equal({"تابلوي شماره 1", "تابلوي شماره 3"}, f.LST_Select.Items.Cast(Of String))
                Assert.Equal(Ocx_Tablo.Noe_Select.Entekhab, Marker(f, 3).Z_ISSelect)
-               Dim shown = 0
+               Dim shown = 0, items = ""
                Answer(Of frm_M_Ejare)(Sub(o)
                                           shown = o.DGW.RowCount
+                                          items = String.Join(",", o.Items)
                                           o.M_Moshtary.z_ID = "1"
                                           o.txtNUM.Text = "5"
                                           o.CmdSave_Click(Nothing, Nothing)
                                       End Sub)
                f.CmdSave.PerformClick()
                Assert.Equal(2, shown)
+               Assert.Equal("1,3", items)
                Assert.Equal("1", Rows("Select Code_E From M_Ejare"))
                Assert.Equal("1,3", Rows("Select Code_T From M_Ejare_D Where Code_E = 1 Order By Code_T"))
                Assert.Equal(MeDate, Rows("Select Distinct Date_TJ From M_Ejare_D"))
@@ -220,6 +224,12 @@ Public Class MapTests
         Boards()
         Ui(Sub()
                Dim f = Main()
+               ' With no order listed, edit on map does nothing.
+               Dim empty As New frm_MSH With {.Main_Noe = Zen_Noe_Form.Ejare}
+               empty.Show()
+               empty.cmdEMap.PerformClick()
+               Assert.Equal(0, f.TabControl1.SelectedIndex)
+               empty.Close()
                OrderOnMap(f, Nothing, 1, 3)
                Sql("Update M_Ejare_D Set Date_TJ = '1390/01/05' Where Code_T = 1")
                Answer(Of frm_MSH)(Sub(m) m.cmdEMap.PerformClick())

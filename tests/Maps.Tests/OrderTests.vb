@@ -262,6 +262,14 @@ Public Class OrderTests
                Dim g As New frm_M_Ejare With {.TableCode = 1}
                g.Show()
                loaded = g.M_Moshtary.z_Text & "|" & g.Z_Select1.z_Text & "|" & g.txtNUM.Text & "|" & g.DGW.RowCount & "|" & (g.PicBox.Image IsNot Nothing)
+               ' A code that another order has is refused, and the order keeps its boards.
+               Sql("Insert into M_Ejare (Code_E,Date_E,Serial,Code_MS,Date_Start,Date_End,Num_E,Matn,Code_User,Code_M_Noe,BGN) values(8,'1405/01/01','',1,'1405/01/01','1405/02/01',1,'',1,1,1)")
+               g.txtCode.Text = "8"
+               g.CmdSave_Click(Nothing, Nothing)
+               Assert.Equal(2L, CLng(Sql("Select count(*) From M_Ejare_D Where Code_E = 1")))
+               Assert.Single(Errors)
+               Errors.Clear()
+               Sql("Delete From M_Ejare Where Code_E = 8")
                g.CmdSDelete_Click(Nothing, Nothing)
                g.txtCode.Text = "9"
                g.CmdSave_Click(Nothing, Nothing)
@@ -330,6 +338,15 @@ Public Class OrderTests
                                      End Sub)
                f.CmdSNew_Click(Nothing, Nothing)
                Assert.Equal(1, f.DGW.RowCount)
+               ' Editing that row keeps its board and saves the new date.
+               Answer(Of frm_M_Sabt)(Sub(s)
+                                         s.Z_Date1.z_Text = "1405/02/02"
+                                         s.CmdSave_Click(Nothing, Nothing)
+                                         s.Close()
+                                     End Sub)
+               Dim edit As New frm_M_Sabt With {.TableCode = CStr(Sql("Select ID_FF From " & TempTable(f))), .TableName = TempTable(f), .Meform = f}
+               edit.ShowDialog(f)
+               Assert.Equal("1405/02/02", Sql("Select Date_TJ From " & TempTable(f)))
                Clipboard.SetText("1" & vbCrLf & "3" & vbCrLf & "99")
                Answer(Of frm_M_Copy)(Sub(c)
                                          c.cmdMemory.PerformClick()

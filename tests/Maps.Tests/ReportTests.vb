@@ -128,8 +128,8 @@ Public Class ReportTests
         Dim orders = data.Tables(0)
         Assert.Equal({"كد سفارش", "نام موسسه", "تاريخ شروع", "تاريخ اتمام", "قرارداد", "درخواست", "تخصيصي", "توضيحات"},
                      orders.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))
-        ' The orders table lists every order with its count of boards; the filters narrow the boards.
-        Assert.Equal({"2", "1"}, orders.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("تخصيصي"))))
+        ' The filters narrow the orders, each with its count of boards, and the boards.
+        Assert.Equal({"2|1"}, orders.Rows.Cast(Of DataRow).Select(Function(r) r("كد سفارش") & "|" & r("تخصيصي")))
         Assert.Equal({3}, data.Tables(1).Rows.Cast(Of DataRow).Select(Function(r) CInt(r("كد تابلو"))))
         Assert.Equal(0, CInt(Sql(Views)))
     End Sub
@@ -166,7 +166,7 @@ Public Class ReportTests
         Assert.Equal(0, CInt(Sql(Views)))
     End Sub
 
-    ''' <summary>Each ticked range of the orders report narrows the boards of the orders.</summary>
+    ''' <summary>Each ticked range of the orders report narrows the orders and their boards.</summary>
     <Fact>
     Public Sub EachOrdersFilterNarrowsTheBoards()
         NewDatabase()
@@ -232,20 +232,20 @@ Public Class ReportTests
     ' The board codes of the orders report's boards table after setup fills its filters.
     Private Function OrdersReport(ByVal setup As Action(Of frm_M_E_Report)) As Integer()
         Dim t As DataTable = Nothing
-        Dim orders As Integer
+        Dim orders As Integer()
         Ui(Sub()
                Dim frm As New frm_M_E_Report
                frm.Show()
                setup(frm)
                OnViewer(Sub(v)
-                            orders = v.Rpt_Dataset.Tables("درخواستها").Rows.Count
+                            orders = v.Rpt_Dataset.Tables("درخواستها").Rows.Cast(Of DataRow).Select(Function(r) CInt(r("كد سفارش"))).OrderBy(Function(c) c).ToArray
                             t = v.Rpt_Dataset.Tables("تابلوها")
                         End Sub)
                frm.CmdReport_Click(frm.CmdReport, Nothing)
                frm.Close()
            End Sub)
-        ' The orders table keeps every order.
-        Assert.Equal(2, orders)
+        ' The orders table lists the orders of those boards.
+        Assert.Equal(t.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("كد سفارش"))).Distinct.OrderBy(Function(c) c), orders)
         Return t.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("كد تابلو"))).OrderBy(Function(c) c).ToArray
     End Function
 

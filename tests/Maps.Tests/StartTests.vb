@@ -14,6 +14,10 @@ Public Class StartTests
                ' The next start runs no block again: a second CREATE TABLE M_BGN would fail.
                Mdl_Setting_Update_Master()
                Assert.Empty(Errors)
+               ' A version stored without its dots by an older program (0.9.9.9) is older: the start writes its own.
+               Sql("Update Setting Set UPV12 = '" & Replace(Mdl_EncryptStr("999", Update_Enc), "'", "''") & "'")
+               Mdl_Setting_Update_Master()
+               Assert.Equal(Maps.My.MyProject.Application.Info.Version.ToString, Mdl_DecryptStr(Sql("Select UPV12 From Setting"), Update_Enc))
                Assert.False(Mdl_UserCheck(Nothing, 1, "wrong"))
                Assert.True(Mdl_UserCheck(Nothing, 1, "1234"))
                Assert.Equal("1111111111", User_Level)

@@ -307,6 +307,11 @@ Public Class UserTests
     Public Sub LoginKeepsFocusOnEmptyBoxCountsWrongTriesThenEnters()
         NewDatabase()
         Ui(Sub()
+               ' Closed without a login, it leaves the main window unshown.
+               Dim closed As New frm_Splash
+               closed.Show()
+               closed.Close()
+               Assert.False(Main.Visible)
                Dim s As New frm_Splash
                s.Show()
                Messages.Clear()
@@ -317,7 +322,10 @@ Public Class UserTests
                Assert.True(s.TextBoxPassword.Focused)
                s.TextBoxPassword.Text = "bad"
                s.cmdOK.PerformClick()
+               ' A user code that is not a number is a wrong login too.
+               s.TextBoxUsername.Text = "abc"
                s.cmdOK.PerformClick()
+               s.TextBoxUsername.Text = "1"
                Assert.Equal(2, s.ErrTry)
                Assert.Equal({WrongLogin, WrongLogin}, Messages)
                Assert.True(s.cmdOK.Enabled)
