@@ -195,11 +195,11 @@ Public Class frm_MSH
         End If
 
         If DGW.ColumnCount > 0 And ComboBox1.SelectedIndex = -1 Then ComboBox1.SelectedIndex = 0
-        If R_Indx > 1 Then
+        If R_Indx > 0 Then
             DGW.Focus()
             ' Clamped because the reloaded list may be shorter than before.
             If R_Indx >= DGW.RowCount Then R_Indx = DGW.RowCount - 1
-            DGW.Rows(R_Indx).Selected = True
+            If R_Indx >= 0 Then DGW.Rows(R_Indx).Selected = True
 
         End If
         Exit Sub

@@ -106,7 +106,7 @@ L0:     Call MDL_MSGX(Me, "S_Data_" & Me.Text, True, "")
         ToltError.Hide(txtCode)
         timTool.Enabled = False
     End Sub
-    Private Sub TextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCode.KeyPress, txtName.KeyPress, txtPass1.KeyPress, txtPass2.KeyPress, CHB_Code.KeyPress, Z_Select3.Z_KeyLost, CheckBox1.KeyPress, CheckBox2.KeyPress, CheckBox3.KeyPress, CheckBox4.KeyPress, CheckBox5.KeyPress, CheckBox6.KeyPress, CheckBox7.KeyPress, CheckBox8.KeyPress, CheckBox9.KeyPress, CheckBox10.KeyPress
+    Private Sub TextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCode.KeyPress, txtName.KeyPress, txtPass1.KeyPress, txtPass2.KeyPress, CHB_Code.KeyPress, CHB_Noe.KeyPress, Z_Select3.Z_KeyLost, CheckBox1.KeyPress, CheckBox2.KeyPress, CheckBox3.KeyPress, CheckBox4.KeyPress, CheckBox5.KeyPress, CheckBox6.KeyPress, CheckBox7.KeyPress, CheckBox8.KeyPress, CheckBox9.KeyPress, CheckBox10.KeyPress
         Dim name = sender.Name
         If name = txtCode.Name OrElse name = txtPass2.Name Then Call MDL_Num_Adad(e, "")
         If Not e.KeyChar = Chr(13) Then Exit Sub

@@ -69,12 +69,14 @@ ErrorHandler:
                     & " exec sp_attach_db @dbname = N'" & Replace(aDbName, "'", "''") & "'," _
                     & "@filename1 = N'" & Replace(db_Mdf_File, "'", "''") & "', @filename2 = N'" & Replace(db_Ldf_File, "'", "''") & "'"
 
-        If Not Mdl_DB_Sql_Command(frm_ST_Load, Con_, strCon) Then Exit Function
+        If Not Mdl_DB_Sql_Command(frm_ST_Load, Con_, strCon) Then Con_.Close() : Exit Function
+        Con_.Close()
 
         MDL_MsgBox("بانك اطلاعاتي با موفقيت متصل شد")
 
         Return True
 ErrorHandler:
+        Con_.Close()
         Mdl_MSGX(frm_ST_Load, "MDL_Atach_DataBase")
         Return False
     End Function
@@ -91,6 +93,7 @@ ErrorHandler:
         db_sqlDataAdapter.SelectCommand = New SqlCommand(queryString, cCon)
 
         db_sqlDataAdapter.Fill(db_dataSet, Name_Adabtor)
+        db_Adaptor = db_sqlDataAdapter
 
         Return True
 ErrorHandler:
@@ -127,7 +130,7 @@ ErrorHandler:
         Mdl_MSGX(MeForm, "Mdl_MsgBox_Delete")
     End Function
 
-    Public Function Mdl_DB_SaveNewData(ByVal MeForm As Form, ByVal strSql As String, ByVal Conect As SqlConnection, ByVal Mode_New As Boolean) As Boolean
+    Public Function Mdl_DB_SaveNewData(ByVal MeForm As Form, ByVal strSql As String, ByVal Conect As SqlConnection, ByRef Mode_New As Boolean) As Boolean
 
         Dim Cmd As SqlClient.SqlCommand
 

@@ -60,7 +60,7 @@ ErrorHandler:
                     FilePut(101, db_Patch & vbNewLine)
 
                     FileClose()
-                    GoTo Handler
+                    Resume Handler
                 Else
                     End
                 End If

@@ -30,8 +30,7 @@ Module MdlsError
             MeformErr = Meform
             ErrSender = sender
             ErrFrm = New frm_ST_Err
-            Dim iini As String
-            iini = ErrFrm.ShowDialog(Meform)
+            Mdl_MSGX = ErrFrm.ShowDialog(Meform)
         End If
     End Function
 

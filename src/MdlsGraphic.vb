@@ -52,7 +52,7 @@ Module MdlsGraphic
             If True Then
                 .BackColor = SelectColor
                 If SizeFont Then
-                    Dim FS As Long = .Font.Size
+                    Dim FS As Single = .Font.Size
                     FS = FS + 1.0F
                     .Font = New Font(.Font.Name, FS, .Font.Style, .Font.Unit)
                 End If
@@ -65,7 +65,7 @@ Module MdlsGraphic
             If True Then
                 .BackColor = TextColor
                 If SizeFont Then
-                    Dim FS As Long = .Font.Size
+                    Dim FS As Single = .Font.Size
                     FS = FS - 1.0F
                     .Font = New Font(.Font.Name, FS, .Font.Style, .Font.Unit)
                 End If

@@ -135,14 +135,14 @@ Public Class Z_SH
         On Error Resume Next
         Dim Frm_TMP
         Frm_TMP = Me.FindForm
-        Call Mdl_GotFocus(Frm_TMP.[True], sender, Frm_TMP.SelectColor, True)
+        Call Mdl_GotFocus(True, sender, Frm_TMP.SelectColor, True)
     End Sub
 
     Private Sub TextBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.LostFocus
         On Error Resume Next
         Dim Frm_TMP
         Frm_TMP = Me.FindForm
-        Call Mdl_LostFocus(Frm_TMP.[True], sender, Frm_TMP.TextColor, True)
+        Call Mdl_LostFocus(True, sender, Frm_TMP.TextColor, True)
     End Sub
 
     Private Sub TextBox_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress

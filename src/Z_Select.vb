@@ -30,6 +30,7 @@ Public Class Z_Select
             ' Enter typed in the code box.
             RaiseEvent Z_KeyLost(Me, New KeyPressEventArgs(Chr(13)))
         End If
+        SelectForm.Dispose()
 
     End Sub
     Public Event Z_KeyLost As Z_KeyLostEventHandler

@@ -93,7 +93,7 @@ Public Class Z_Taghvim
     End Property
     Public zTooltTip As String
     Public Tool_Tatil As String
-    Private Sub lbl_Fa_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbl_Fa.DoubleClick, Label2.DoubleClick, Me.DoubleClick, Lbl_En.DoubleClick
+    Private Sub lbl_Fa_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbl_Fa.DoubleClick, Label2.DoubleClick, Me.DoubleClick, Lbl_En.DoubleClick, lbl_Ar.DoubleClick, lbl_ARMah.DoubleClick, lbl_ENMah.DoubleClick
         ' The sender is always the tile itself, whichever part was clicked.
         RaiseEvent Z_DoubleClick(Me, e)
     End Sub

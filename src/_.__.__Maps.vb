@@ -103,7 +103,9 @@ Module Mdls_Maps
             mstream.Write(arrImage, 0, arrImage.Length)
             ' The outer Bitmap copies the image, so the result does not need the stream that is
             ' closed next.
-            Rimg = New Bitmap(New Bitmap(mstream))
+            Dim Tmp_Bmp As New Bitmap(mstream)
+            Rimg = New Bitmap(Tmp_Bmp)
+            Tmp_Bmp.Dispose()
             mstream.Close()
         End If
         Return Rimg

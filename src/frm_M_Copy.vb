@@ -152,7 +152,8 @@ Err_Renam:
         End If
 ' The normal path also reaches this label, so the mouse pointer is always reset.
 Er_Wh:
-
+        FileClose(1)
+        If Err.Number <> 0 Then Mdl_MSGX(Me, "cmdFile_" & Me.Text, True, "")
         Mdl_Mouse_Pointer(0)
 
     End Sub

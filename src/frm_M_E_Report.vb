@@ -57,7 +57,7 @@ Public Class frm_M_E_Report
                 CHB_Moshtary.Focus()
 
             Case Z_M_Moshtary1.Name
-                Z_M_Moshtary1.Focus()
+                Z_M_Moshtary2.Focus()
 
             Case Z_M_Moshtary2.Name
                 CHB_Date_E.Focus()
@@ -202,7 +202,7 @@ Public Class frm_M_E_Report
 
             Case CHB_Moshtary.Name
                 If Z_M_Moshtary1.Enabled = True Then
-                    Z_M_Moshtary2.Focus()
+                    Z_M_Moshtary1.Focus()
                 Else
                     CHB_Date_E.Focus()
                 End If
@@ -228,7 +228,7 @@ Public Class frm_M_E_Report
                 If Z_Date5.Enabled = True Then
                     Z_Date5.Focus()
                 Else
-                    CmdReport.Focus()
+                    CHB_NUM_D.Focus()
                 End If
 
             Case CHB_NUM_D.Name

@@ -258,7 +258,7 @@ Public Class frm_M_Ejare
 
         End With
         DGW.Focus()
-        If DGW.RowCount > 1 Then
+        If DGW.RowCount > 0 Then
             ' The query has no ORDER BY, so when no board type is chosen yet, the type may come
             ' from any board in the temp table.
             If Val(Z_Select1.z_ID) = 0 Then Z_Select1.z_ID = MDL_DB_Find_Data(Me, Con, " Select Code_M_Noe From " & Name_TMP_Data & " FF Inner Join M_Tablo T On FF.Code_T = T.Code_T ")

@@ -15,7 +15,7 @@ Public Class frm_ST_Taghvim
         Call Mdl_FrmClosing(Me, Nothing)
     End Sub
     Private Sub timTool_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles timTool.Tick
-        ToltError.Hide(cmb_Noe)
+        ToltError.Hide(txtMatn)
         ' One-shot timer: it stops after a single tick.
         timTool.Enabled = False
     End Sub

@@ -93,7 +93,7 @@ Public Class frm_Select
             End If
         End With
 
-        If Old_CellIndex > 1 Then
+        If Old_CellIndex > 0 Then
             DGW.Focus()
             ' Keeps the old row position after a requery, clamped to the new size. For example,
             ' index 10 with 4 rows gives 3; an empty result gives -1, which is skipped below.
