@@ -245,7 +245,7 @@ L2:     Mdl_MSGX(Me, "SMA_" & Me.Text, True, "")
         End With
     End Sub
     Public Sub SMA_M_Moshtary(ByVal Sql_str As String)
-        If Not Mdl_User_Level(Noe_User_Level.F_Moshtary) Then Me.Close()
+        If Not Mdl_User_Level(Noe_User_Level.F_Moshtary) Then Me.Close() : Exit Sub
 
 
         Dim Str_Sql As String
@@ -285,7 +285,7 @@ L2:     Mdl_MSGX(Me, "SMA_" & Me.Text, True, "")
         End With
     End Sub
     Public Sub SMA_M_Tablo(ByVal Sql_str As String)
-        If Not Mdl_User_Level(Noe_User_Level.F_Tablo) Then Me.Close()
+        If Not Mdl_User_Level(Noe_User_Level.F_Tablo) Then Me.Close() : Exit Sub
         cmdBGN.Visible = True
 
         Dim Str_Sql As String
@@ -343,7 +343,7 @@ L2:     Mdl_MSGX(Me, "SMA_" & Me.Text, True, "")
         End With
     End Sub
     Public Sub SMA_M_Ejare(ByVal Sql_str As String)
-        If Not Mdl_User_Level(Noe_User_Level.F_Ejare) Then Me.Close()
+        If Not Mdl_User_Level(Noe_User_Level.F_Ejare) Then Me.Close() : Exit Sub
         cmdEMap.Visible = True
         Dim Str_Sql As String
         ' Column aliases set the grid headers, so only the row-number header is set below. The
@@ -412,7 +412,7 @@ L2:     Mdl_MSGX(Me, "SMA_" & Me.Text, True, "")
     End Sub
     Public Sub SMA_M_User(ByVal Sql_str As String)
         cmdPrint.Visible = False
-        If Not Mdl_User_Level(Noe_User_Level.F_User) Then Me.Close()
+        If Not Mdl_User_Level(Noe_User_Level.F_User) Then Me.Close() : Exit Sub
         Dim Str_Sql As String
         Str_Sql = "Select ROW_NUMBER() OVER(ORDER BY Code_User) as 'radif',Code_User,Name_User From User_Setting Where Code_User > 0 " & Sql_str
 

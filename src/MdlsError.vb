@@ -65,6 +65,8 @@ Module MdlsError
                         Mdl_ErrorList = "نام كاربري و يا كلمه عبور بانك اطلاعاتي اشتباه است"
                     Case Microsoft.VisualBasic.Left("Cannot insert duplicate key row in object", iterations)
                         Mdl_ErrorList = "اين كد تكراري است لطفا كد ديگري انتخاب نمائيد."
+                    Case Else
+                        Mdl_ErrorList = "خطاي ناشناخته، لطفا به واحد پشتيباني نرم افزار اطلاع دهيد"
                 End Select
             Case Else
 

@@ -44,6 +44,8 @@ Module MdlsGraphic
         Rect.Width = Meform.Width - 1
         Dim SamplePen As New Pen(Rangh, Kolofty)
         Gr.DrawRectangle(SamplePen, Rect)
+        SamplePen.Dispose()
+        Gr.Dispose()
     End Sub
 
     Sub Mdl_GotFocus(ByVal Setfocus As Boolean, ByVal sender As Object, ByVal SelectColor As Color, Optional ByVal SizeFont As Boolean = True)
@@ -77,6 +79,8 @@ Module MdlsGraphic
         Dim Gr As Graphics = Meform.CreateGraphics
         Dim SamplePen As New Pen(cColor, LenPen)
         Gr.DrawLine(SamplePen, X1, Y1, X2, Y2)
+        SamplePen.Dispose()
+        Gr.Dispose()
     End Sub
 
     Sub Mdl_Graphic_OBJtoOBJ(ByVal sender As Object, ByVal Obj1 As Object, ByVal Obj2 As Object, ByVal Gz_Color As Color, ByVal Gz_Pen As Integer, Optional ByVal Xjame As Double = 0, Optional ByVal Yjame As Double = 0)

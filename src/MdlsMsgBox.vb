@@ -9,8 +9,9 @@ Module MdlsMsgBox
         MsgboxTXT = Txt
         MsgboxCaption = Caption
         MsgboxNoe = Noe
-        Dim FrmMsgBox As New frm_ST_MsgBox
-        Return FrmMsgBox.ShowDialog()
+        Using FrmMsgBox As New frm_ST_MsgBox
+            Return FrmMsgBox.ShowDialog()
+        End Using
     End Function
 
     Enum Noe_Msgbox

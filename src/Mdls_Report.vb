@@ -11,6 +11,7 @@ Module Mdls_Report
         Frm.Rpt_Dataset = Rpt_Dataset
         Frm.Rpt_Name = Rpt_Name
         Frm.ShowDialog(Meform)
+        Frm.Dispose()
 
     End Function
 

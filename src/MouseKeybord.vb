@@ -190,7 +190,7 @@ ERR:
             End If
         Next
 
-        InputLanguage.CurrentInputLanguage = Zen_Char
+        If Zen_Char IsNot Nothing AndAlso Zen_Char.Culture.LCID = z_Lang Then InputLanguage.CurrentInputLanguage = Zen_Char
 
     End Sub
 

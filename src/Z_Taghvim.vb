@@ -70,6 +70,7 @@ Public Class Z_Taghvim
                 End If
                 ' Cleared first so a tile given a new date drops the old occasion.
                 zTooltTip = ""
+                Tool_Tatil = ""
                 ToltHelp.RemoveAll()
                 Dim tatil As Integer
                 Dim Noetatil As Integer

@@ -154,6 +154,7 @@ Public Class frm_M_Ejare
         dlg.TableName = Name_TMP_Data
         dlg.Meform = Me
         dlg.ShowDialog(Me)
+        dlg.Dispose()
     End Sub
 
     Public Sub CmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
