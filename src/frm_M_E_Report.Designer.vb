@@ -86,7 +86,7 @@ Partial Class frm_M_E_Report
         Me.CmdExit.Size = New System.Drawing.Size(100, 35)
         Me.CmdExit.TabIndex = 1
         Me.CmdExit.Text = My.MySettings.Default.cmd_Exit_Text
-        Me.ToltError.SetToolTip(Me.CmdExit, "(Esc) - (F12)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "بستن فرم")
+        Me.ToltHelp.SetToolTip(Me.CmdExit, "(Esc) - (F12)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "بستن فرم")
         Me.CmdExit.UseVisualStyleBackColor = False
         '
         'ColorDialog1

@@ -57,7 +57,7 @@ Partial Class frm_ST_Taghvim
         Me.CmdExit.Size = New System.Drawing.Size(100, 35)
         Me.CmdExit.TabIndex = 1
         Me.CmdExit.Text = My.MySettings.Default.cmd_Exit_Text
-        Me.ToltError.SetToolTip(Me.CmdExit, "(Esc) - (F12)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "بستن فرم")
+        Me.ToltHelp.SetToolTip(Me.CmdExit, "(Esc) - (F12)" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "بستن فرم")
         Me.CmdExit.UseVisualStyleBackColor = My.MySettings.Default.cmd_Visual_Style
         '
         'ColorDialog1
