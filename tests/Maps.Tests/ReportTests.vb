@@ -38,6 +38,7 @@ Public Class ReportTests
         Dim printed As String = Nothing
         Dim designed As Boolean
         Dim shownAlias As String = Nothing
+        Dim rendered As Integer
         Ui(Sub()
                Dim frm As New frm_M_Report
                frm.Show()
@@ -46,6 +47,7 @@ Public Class ReportTests
                OnViewer(Sub(v)
                             table = v.Rpt_Dataset.Tables(0)
                             shownAlias = v.StiViewer.Report.ReportAlias
+                            rendered = CType(GetType(Stimulsoft.Report.StiReport).GetProperty("RenderedTables", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(v.StiViewer.Report), List(Of Stimulsoft.Report.Components.StiRenderedTable)).Sum(Function(t) t.Rows.Count)
                             v.cmdPrint_Click(Nothing, Nothing)
                             Dim w = Application.OpenForms.Cast(Of Form).Last
                             printed = w.Text
@@ -64,6 +66,8 @@ Public Class ReportTests
         Assert.Equal({2, 3}, table.Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))))
         Assert.Equal("استرابورد", table.Rows(0)(2))
         Assert.Equal("گزارش تابلوها", shownAlias)
+        ' The viewer shows the rows handed to it: the template, once loaded, gets them registered again.
+        Assert.Equal(2, rendered)
         Assert.Equal("گزارش تابلوها", printed)
         Assert.True(designed)
         Assert.Equal(0, CInt(Sql(Views)))
