@@ -347,7 +347,7 @@ L0:
         ' transaction, so if the next command fails the delete is rolled back with it.
         If Mdl_DB_Sql_Command(Me, Con, "SET XACT_ABORT ON BEGIN TRAN " & Str_DelQuery, True, "") = False Then Exit Function
         ' The header write and the detail insert travel in one batch.
-        If Mdl_DB_Sql_Command(Me, Con, UpQuery & vbCrLf & Str_INQuery & vbCrLf & "COMMIT TRAN", True, "") = False Then Exit Function
+        If Mdl_DB_Sql_Command(Me, Con, UpQuery & vbCrLf & Str_INQuery & vbCrLf & "COMMIT TRAN SET XACT_ABORT OFF", True, "") = False Then Exit Function
         ' Without an image SaveImage is not called, so an update leaves the stored PIC unchanged.
         If PicBox.Image IsNot Nothing Then
             SaveImage(Val(txtCode.Text), PicBox.Image)
