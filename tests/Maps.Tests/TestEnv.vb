@@ -33,6 +33,9 @@ Public Module TestEnv
     Public Sub Ui(ByVal act As Action)
         If Thread.CurrentThread Is UiThread Then act() : Exit Sub
         If UiThread Is Nothing Then
+            ' Mono's file dialogs open on the desktop when the folder they showed last is gone, and
+            ' then save nothing while the desktop folder is missing.
+            Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
             Dim queue = Work
             UiThread = New Thread(Sub()
                                       For Each a In queue.GetConsumingEnumerable()
@@ -62,7 +65,7 @@ Public Module TestEnv
             Work.CompleteAdding()
             Work = New BlockingCollection(Of Action)
             UiThread = Nothing
-            Throw New TimeoutException("a window of the program was left open")
+            Throw New TimeoutException("a window of the program was left open: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType.Name & " """ & f.Text & """")))
         End If
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
