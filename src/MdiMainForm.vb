@@ -175,7 +175,7 @@ Public Class MdiMainForm
         If Not CmdSave.Visible Then Exit Function
         Code = 0
         For i = 0 To LST_Select.Items.Count - 1
-            ' LST_Select items are written at 165 as a 13-character Persian prefix followed by the
+            ' LST_Select items are written below as a 13-character Persian prefix followed by the
             ' board code, so Mid from position 14 returns the code. DEL_To_Map and CmdSave_Click
             ' read it the same way, so changing the prefix text breaks all three.
             Code = Mid(LST_Select.Items(i), 14)

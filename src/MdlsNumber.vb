@@ -1,4 +1,4 @@
-' MdlsNumber: ConvertNumber and Exchange (numbers in Persian words), missing from the first commit.
+' MdlsNumber: ConvertNumber and Exchange (numbers in Persian words).
 ' Exchange is Public outside the module: Z_Price.z_Horof takes it as a parameter.
 Public Enum Exchange
     None = 0

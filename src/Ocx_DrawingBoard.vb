@@ -1,4 +1,4 @@
-' Ocx_DrawingBoard: the pan-and-zoom picture board of Ocx_ImageControl (DrawingBoard1), missing from the first commit.
+' Ocx_DrawingBoard: the pan-and-zoom picture board of Ocx_ImageControl (DrawingBoard1).
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Imaging
 

@@ -1,4 +1,4 @@
-' Z_Export.Export: writes a grid's cells to an Excel file (MdlsPoblic.MDL_Excell_Fill_Data), missing from the first commit.
+' Z_Export.Export: writes a grid's cells to an Excel file (MdlsPoblic.MDL_Excell_Fill_Data).
 Imports System.IO
 Imports System.Text
 

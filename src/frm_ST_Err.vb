@@ -1,4 +1,4 @@
-' frm_ST_Err: the error window, missing from the first commit.
+' frm_ST_Err: the error window.
 Imports System.IO
 
 ''' <summary>

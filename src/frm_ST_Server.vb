@@ -1,4 +1,4 @@
-' frm_ST_Server: the server settings dialog, missing from the first commit.
+' frm_ST_Server: the server settings dialog.
 ''' <summary>
 ''' Asked by MdlsDir.Mdl_Dir_Server when Server.ini is missing: the server name, the SQL user and
 ''' password and the folder of the database file go into db_ServerName, db_UserName, db_Password

@@ -1,4 +1,4 @@
-' zCrypto: the program's text encryption (MdlsLock.Mdl_EncryptStr / Mdl_DecryptStr), missing from the first commit.
+' zCrypto: the program's text encryption (MdlsLock.Mdl_EncryptStr / Mdl_DecryptStr).
 Imports System.Security.Cryptography
 Imports System.Text
 

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 8: the boards list, the board form (also from the map's "new board"), the lookups through
+''' The boards list, the board form (also from the map's "new board"), the lookups through
 ''' frm_Select and frm_New_Select, archive through frm_M_BGN, and the list's Excel export.
 ''' </summary>
 Public Class BoardTests

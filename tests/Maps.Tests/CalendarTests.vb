@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>Jobs 13 to 15 (issue 12): the backup, the calendar and its occasions, the exit and the shortcut keys.</summary>
+''' <summary>The backup, the calendar and its occasions, the exit and the shortcut keys.</summary>
 Public Class CalendarTests
 
     Private Shared Sub Press(ByVal f As Form, ByVal k As Keys)

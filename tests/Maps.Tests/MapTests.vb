@@ -1,4 +1,4 @@
-''' <summary>Issue 7: the map's markers, zoom and pan, filter and reservations, board panel and orders chosen on it.</summary>
+''' <summary>The map's markers, zoom and pan, filter and reservations, board panel and orders chosen on it.</summary>
 Public Class MapTests
 
     ''' <summary>Two types (red, blue), an owner, two regions, a street, a customer and three boards.</summary>
@@ -43,7 +43,7 @@ Public Class MapTests
         f.CmdSave.PerformClick()
     End Sub
 
-    ''' <summary>An order for these boards, chosen on the map as job 5 does.</summary>
+    ''' <summary>An order for these boards, chosen on the map as a user does.</summary>
     Private Shared Sub OrderOnMap(ByVal f As MdiMainForm, ByVal pic As Image, ByVal ParamArray codes() As Long)
         f.TabControl1.SelectTab(1)
         f.CmdNew.PerformClick()

@@ -1,12 +1,12 @@
 Imports System.IO
 Imports System.Reflection
 
-''' <summary>Issue 9: customers, the orders list, the order form with its boards, picture and dates.</summary>
+''' <summary>Customers, the orders list, the order form with its boards, picture and dates.</summary>
 Public Class OrderTests
 
     Private Const Taken As String = "اين تابلو قبلا انتخاب شده است"
 
-    ''' <summary>A type, owner, region and street, three boards (issue 8's job) and the customers given.</summary>
+    ''' <summary>A type, owner, region and street, three boards and the customers given.</summary>
     Private Shared Sub Boards(ByVal ParamArray customers() As String)
         Sql("Insert into M_Noe values(1,'Billboard'," & Color.Red.ToArgb & ");Insert into M_Malek values(1,'City');" &
             "Insert into M_Mantaghe values(1,'North');Insert into M_ADD values(1,'Main St');" &
@@ -61,7 +61,7 @@ Public Class OrderTests
         Return CStr(GetType(frm_M_Ejare).GetField("Name_TMP_Data", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
     End Function
 
-    ''' <summary>Job 1: the customers list: new with the next code, edit renumbering the row, search, delete.</summary>
+    ''' <summary>The customers list: new with the next code, edit renumbering the row, search, delete.</summary>
     <Fact>
     Public Sub CustomersListNewEditSearchDelete()
         NewDatabase()
@@ -130,7 +130,7 @@ Public Class OrderTests
         Assert.StartsWith("اين داده مورد استفاده قرار گرفته و قابل پاك كردن نمي باشد.", Errors(0))
     End Sub
 
-    ''' <summary>Job 2: the orders list: newest first with the count of boards; new, edit, search by text, delete.</summary>
+    ''' <summary>The orders list: newest first with the count of boards; new, edit, search by text, delete.</summary>
     <Fact>
     Public Sub OrdersListNewEditSearchDelete()
         NewDatabase()
@@ -177,7 +177,7 @@ Public Class OrderTests
     End Sub
 
     ''' <summary>
-    ''' Job 3: the order form: customer picked from the list, start date from the calendar, a board
+    ''' The order form: customer picked from the list, start date from the calendar, a board
     ''' through frm_M_Sabt and more from a text file, the picture from a file; save and exit.
     ''' </summary>
     <Fact>
@@ -244,7 +244,7 @@ Public Class OrderTests
         Assert.Empty(Errors)
     End Sub
 
-    ''' <summary>Job 4: editing loads fields, boards and picture; saving replaces the boards and a new code takes them along.</summary>
+    ''' <summary>Editing loads fields, boards and picture; saving replaces the boards and a new code takes them along.</summary>
     <Fact>
     Public Sub EditOrderReplacesBoardsAndMovesThemWithTheCode()
         NewDatabase()

@@ -1,6 +1,6 @@
 Imports Stimulsoft.Report.Design
 
-''' <summary>Job 12: the boards report and the orders report through the report viewer (frm_ST_Report).</summary>
+''' <summary>The boards report and the orders report through the report viewer (frm_ST_Report).</summary>
 Public Class ReportTests
 
     Private Const Views As String = "Select count(*) From sysobjects Where xtype = 'V'"

@@ -1,4 +1,4 @@
-''' <summary>Job 1: the start (settings, attach, upgrade), the login and the main window.</summary>
+''' <summary>The start (settings, attach, upgrade), the login and the main window.</summary>
 Public Class StartTests
 
     <Fact>

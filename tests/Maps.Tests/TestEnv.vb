@@ -7,7 +7,7 @@ Imports System.Threading
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' What the job tests share: the SQL Server stand-in on a free port, a fresh EHS_MAP made from the
+''' What the tests share: the SQL Server stand-in on a free port, a fresh EHS_MAP made from the
 ''' program's script and attached, opened and upgraded by Sub Main's own steps, one thread for all
 ''' WinForms work, and answers to the program's modal windows.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 10: the users list and form, the permission digits of EN_H, the limits by region and
+''' The users list and form, the permission digits of EN_H, the limits by region and
 ''' type, and the login window.
 ''' </summary>
 Public Class UserTests
