@@ -35,14 +35,14 @@ Module MdlUser
         Dim oPass As String = Nothing
 
         Dim xLevel As String = Nothing
-        Dim [cStr] As String = Nothing
+        Dim xPLW As String = Nothing
 
         ' The password is encrypted first, and the stored ID_S is compared with that encrypted
         ' form.
         oPass = MdlsLock.Mdl_EncryptStr(zPass, MdlsLock.PasEncript)
         z_User.Code_User = MdlsDataBank.Mdl_DB_Find_Dual_Data(Meform, MdlsDataBank.Con, _
         "Select Code_User,Name_User,EN_H,PLW,Code_M_Mantaghe,Code_M_Noe From User_Setting Where Code_User =" & zUser & " And ID_S ='" & oPass & "'", _
-        z_User.Name_User, xLevel, [cStr], z_User.Code_Mantaghe, z_User.Code_Noe)
+        z_User.Name_User, xLevel, xPLW, z_User.Code_Mantaghe, z_User.Code_Noe)
 
         ' Nothing for a Long is 0, so a code of 0 means no row matched.
         If z_User.Code_User = Nothing Then Exit Function
@@ -53,10 +53,10 @@ Module MdlUser
         ' End terminates the whole application at once; no closing events run.
         If Not Mdls_Maps.Mdl_User_Level(Noe_User_Level.IS_BGN) Then End
 
-        ' Characters 8 and 9 of the settings string are flags. Any non-zero digit turns on edit or
-        ' delete.
-        z_User.Edit_User = If(Val(Mid([cStr], 8, 1)) = 0, False, True)
-        z_User.Delete_User = If(Val(Mid([cStr], 9, 1)) = 0, False, True)
+        ' The IS_Edit and IS_Delete digits of the settings string are flags. Any non-zero digit
+        ' turns on edit or delete.
+        z_User.Edit_User = If(Val(Mid(xPLW, Noe_User_Level.IS_Edit, 1)) = 0, False, True)
+        z_User.Delete_User = If(Val(Mid(xPLW, Noe_User_Level.IS_Delete, 1)) = 0, False, True)
         z_User.Level_User = 2
 
         '' is Shortcut 

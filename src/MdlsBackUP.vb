@@ -108,9 +108,9 @@ Module MdlsBackUP
         Dim Dr As DialogResult
         Dim Name_File As String
         Dim Pa As String
-        Dim WasNew As Boolean
+        Dim Done As Boolean
 
-        ' WasNew becomes True only if the flow reaches the line before AlliError. Any error, or
+        ' Done becomes True only if the flow reaches the line before AlliError. Any error, or
         ' the GoTo after a declined restore, returns False. Cancelling the dialog returns True.
         On Error GoTo AlliError
 
@@ -160,14 +160,14 @@ Module MdlsBackUP
         End If
 
 
-        WasNew = True
+        Done = True
 
 AlliError:
 
         Mdl_Mouse_Pointer(0)
         Mdl_Chang_Lang(Zen_Noe_Lang.z_Farsi)
 
-        Return WasNew
+        Return Done
 
 
     End Function

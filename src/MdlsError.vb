@@ -36,33 +36,33 @@ Module MdlsError
 
     Function Mdl_ErrorList(ByVal errNum As String) As String
         Mdl_ErrorList = ""
-        Dim iterations As Integer = 20
+        Dim Len_Compare As Integer = 20
         Select Case errNum
             Case 5
-                Select Case Microsoft.VisualBasic.Left(ErrObJ.Description, iterations)
-                    Case Microsoft.VisualBasic.Left("DELETE statement conflicted with CO", iterations)
+                Select Case Microsoft.VisualBasic.Left(ErrObJ.Description, Len_Compare)
+                    Case Microsoft.VisualBasic.Left("DELETE statement conflicted with CO", Len_Compare)
                         Mdl_ErrorList = "اين داده مورد استفاده قرار گرفته و قابل پاك كردن نمي باشد."
-                    Case Microsoft.VisualBasic.Left("Violation of PRIMARY KEY constraint", iterations)
+                    Case Microsoft.VisualBasic.Left("Violation of PRIMARY KEY constraint", Len_Compare)
                         Mdl_ErrorList = "اين كد تكراري است لطفا كد ديگري انتخاب نمائيد."
-                    Case Microsoft.VisualBasic.Left("UPDATE statement conflicted with COLUMN REFERENCE constrain", iterations)
+                    Case Microsoft.VisualBasic.Left("UPDATE statement conflicted with COLUMN REFERENCE constrain", Len_Compare)
                         Mdl_ErrorList = "اين داده مورد استفاده قرار گرفته و كد قابل اصلاح نمي باشد."
-                    Case Microsoft.VisualBasic.Left("A transport-level error has occurred when sending the request to the server", iterations), Microsoft.VisualBasic.Left("An error has occurred while establishing a connection to the server.  When connecting to SQL Server 2005", iterations)
+                    Case Microsoft.VisualBasic.Left("A transport-level error has occurred when sending the request to the server", Len_Compare), Microsoft.VisualBasic.Left("An error has occurred while establishing a connection to the server.  When connecting to SQL Server 2005", Len_Compare)
                         Mdl_ErrorList = "اتصال به سرور قطع شده است."
-                    Case Microsoft.VisualBasic.Left("SQL Server has been paused. No new connections will be allowed", iterations)
+                    Case Microsoft.VisualBasic.Left("SQL Server has been paused. No new connections will be allowed", Len_Compare)
                         Mdl_ErrorList = "سرويس دهنده سرور در حالت توقف قرار دارد."
-                    Case Microsoft.VisualBasic.Left("Cannot bind to the property or column Sotoh on the DataSource Parameter(name) ", iterations)
+                    Case Microsoft.VisualBasic.Left("Cannot bind to the property or column Sotoh on the DataSource Parameter(name) ", Len_Compare)
                         Mdl_ErrorList = "سرويس دهنده سرور در حالت توقف قرار دارد، جدول غير قابل رسم است."
-                    Case Microsoft.VisualBasic.Left("ExecuteNonQuery requires an open and available Connection. The connection's current state is closed", iterations)
+                    Case Microsoft.VisualBasic.Left("ExecuteNonQuery requires an open and available Connection. The connection's current state is closed", Len_Compare)
                         Mdl_ErrorList = "سرويس دهنده سرور در حالت توقف قرار دارد."
-                    Case Microsoft.VisualBasic.Left("Fill: expected a non-empty string for the SourceTable name.", iterations)
+                    Case Microsoft.VisualBasic.Left("Fill: expected a non-empty string for the SourceTable name.", Len_Compare)
                         Mdl_ErrorList = "اطلاعات ناقص مورد قبول نمي باشد."
-                    Case Microsoft.VisualBasic.Left("Violation of UNIQUE KEY constraint ", iterations)
+                    Case Microsoft.VisualBasic.Left("Violation of UNIQUE KEY constraint ", Len_Compare)
                         Mdl_ErrorList = "اين كد تكراري است لطفا كد ديگري انتخاب نمائيد."
-                    Case Microsoft.VisualBasic.Left("Cannot open database requested in login ", iterations)
+                    Case Microsoft.VisualBasic.Left("Cannot open database requested in login ", Len_Compare)
                         Mdl_ErrorList = "بانك اطلاعاتي مورد نظر شما وجود ندارد."
-                    Case Microsoft.VisualBasic.Left("Login failed for user", iterations)
+                    Case Microsoft.VisualBasic.Left("Login failed for user", Len_Compare)
                         Mdl_ErrorList = "نام كاربري و يا كلمه عبور بانك اطلاعاتي اشتباه است"
-                    Case Microsoft.VisualBasic.Left("Cannot insert duplicate key row in object", iterations)
+                    Case Microsoft.VisualBasic.Left("Cannot insert duplicate key row in object", Len_Compare)
                         Mdl_ErrorList = "اين كد تكراري است لطفا كد ديگري انتخاب نمائيد."
                     Case Else
                         Mdl_ErrorList = "خطاي ناشناخته، لطفا به واحد پشتيباني نرم افزار اطلاع دهيد"

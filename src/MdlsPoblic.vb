@@ -103,11 +103,11 @@ Module MdlsPoblic
     ''' over into the next call. If the result is not OK, the default value 0 is returned.
     ''' </summary>
     Public Function MDL_Form_SMA(ByVal MeForm As Form, ByVal cNoe_Form As Zen_Noe_Form, Optional ByVal Main_IS_Select As Boolean = False, Optional ByVal cIs_User As Boolean = True) As DialogResult
-        Dim CrvFrm As Object = New frm_MSH()
-        CrvFrm.Main_Noe = cNoe_Form
-        CrvFrm.MainIsSelect = Main_IS_Select
+        Dim MSH_Form As Object = New frm_MSH()
+        MSH_Form.Main_Noe = cNoe_Form
+        MSH_Form.MainIsSelect = Main_IS_Select
         MSH_Code = Nothing
-        If CrvFrm.ShowDialog = Windows.Forms.DialogResult.OK Then
+        If MSH_Form.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim xMSH_Code As VariantType = MSH_Code
             MSH_Code = Nothing
             Return xMSH_Code
@@ -129,20 +129,20 @@ Module MdlsPoblic
             Next Y
         Next X
 
-        Dim MeForm As New SaveFileDialog()
-        MeForm.CreatePrompt = True
-        MeForm.OverwritePrompt = True
-        MeForm.CheckPathExists = True
+        Dim Sdialog As New SaveFileDialog()
+        Sdialog.CreatePrompt = True
+        Sdialog.OverwritePrompt = True
+        Sdialog.CheckPathExists = True
 
-        MeForm.FileName = "Export.xls"
-        MeForm.DefaultExt = "xls"
-        MeForm.Filter = "Excel files (*.xls)|*.xls"
+        Sdialog.FileName = "Export.xls"
+        Sdialog.DefaultExt = "xls"
+        Sdialog.Filter = "Excel files (*.xls)|*.xls"
 
         ' If the dialog is cancelled, the method exits and no file is written.
-        If MeForm.ShowDialog() <> DialogResult.OK Then Exit Sub
+        If Sdialog.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim XPort As New Z_Export.Export
         ' The confirmation only appears when the export reports success.
-        If XPort.Export_To_Excel(Table, MeForm.FileName) Then MDL_MsgBox("ذخيره شد", Noe_Msgbox.OkOnlyInfo, "")
+        If XPort.Export_To_Excel(Table, Sdialog.FileName) Then MDL_MsgBox("ذخيره شد", Noe_Msgbox.OkOnlyInfo, "")
 
     End Sub
 

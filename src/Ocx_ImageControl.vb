@@ -413,7 +413,7 @@ eer:
         Next
     End Sub
 
-    Private Sub tbl() Handles تابلوجديدToolStripMenuItem.Click
+    Private Sub تابلوجديدToolStripMenuItem_Click() Handles تابلوجديدToolStripMenuItem.Click
         MDL_Form_Load(Me.FindForm, New frm_M_Tablo, Nothing, MdiMainForm.TSB_X.Text & vbNewLine & MdiMainForm.TSB_Y.Text, True)
     End Sub
     Public Sub Show_Select(ByVal Index As Integer)

@@ -4,25 +4,25 @@ Public Class Z_Price
 
     Private Sub TextBox_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Price.GotFocus
         On Error Resume Next
-        Dim FrmName As Object, foo
-        FrmName = Me.FindForm
+        Dim Frm_TMP As Object, Setfocus
+        Frm_TMP = Me.FindForm
         txt_Price.Text = FormatNumber(txt_Price.Text, 0, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
         ' Late-bound host form members. On Error Resume Next skips failures line by line, so the
         ' text is still reformatted on any form.
-        foo = CBool(FrmName.SetFoucos)
-        MDL_GotFocus(foo, sender, FrmName.SelectColor, True)
+        Setfocus = CBool(Frm_TMP.SetFoucos)
+        MDL_GotFocus(Setfocus, sender, Frm_TMP.SelectColor, True)
     End Sub
     Private Sub TextBox_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_Price.LostFocus
         On Error Resume Next
-        Dim FrmName As Object, foo
+        Dim Frm_TMP As Object, Setfocus
 
-        FrmName = Me.FindForm
+        Frm_TMP = Me.FindForm
         ' Negatives get parentheses but no grouping, e.g. "-1234" becomes "(1234)", which the
         ' z_Price getter reads back.
         txt_Price.Text = FormatNumber(txt_Price.Text, 0, TriState.True, TriState.True, TriState.False)
 
-        foo = CBool(FrmName.SetFoucos)
-        MDL_LostFocus(foo, sender, FrmName.TextColor, True)
+        Setfocus = CBool(Frm_TMP.SetFoucos)
+        MDL_LostFocus(Setfocus, sender, Frm_TMP.TextColor, True)
 
 
     End Sub

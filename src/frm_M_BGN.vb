@@ -30,19 +30,17 @@ Public Class frm_M_BGN
     Private Sub TextBox_KeyPres(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Z_S_BGN.Z_KeyLost
         ' Enter moves focus to Save rather than saving directly.
         If e.KeyChar <> Chr(13) Then Exit Sub
-        Dim z As Object
-        z = sender.Name
-        If z = Z_S_BGN.Name Then Me.CmdSave.Focus()
+        If sender.Name = Z_S_BGN.Name Then Me.CmdSave.Focus()
     End Sub
     Sub L_data()
         On Error GoTo L0
-        Dim getsqlf1 As String
+        Dim Sqlstr As String
 
         Dim DsTemp As New DataSet
         ' TableCode is used as the whole WHERE condition and TableName as the table, so both must
         ' be set before the form is shown.
-        getsqlf1 = "Select BGN from " & TableName & " Where " & TableCode
-        If Mdl_DB_Open_Data(Me, DsTemp, Con, getsqlf1, Nothing, "DB") = False Then Exit Sub
+        Sqlstr = "Select BGN from " & TableName & " Where " & TableCode
+        If Mdl_DB_Open_Data(Me, DsTemp, Con, Sqlstr, Nothing, "DB") = False Then Exit Sub
         Dim DT As DataTable = DsTemp.Tables("DB")
         If DT.Rows.Count = 0 Then Exit Sub
 

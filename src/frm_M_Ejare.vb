@@ -409,19 +409,19 @@ L0:
     End Sub
 
     Public Sub Calend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Calend2.Click, Calend3.Click, Calend1.Click
-        Dim tatti As Z_Date = Nothing
+        Dim Z_DateX As Z_Date = Nothing
         Select Case sender.name
             Case Calend1.Name
-                tatti = Z_Date1
+                Z_DateX = Z_Date1
             Case Calend2.Name
-                tatti = Z_Date2
+                Z_DateX = Z_Date2
             Case Calend3.Name
-                tatti = Z_Date3
+                Z_DateX = Z_Date3
         End Select
 
-        Dim DateTMP As String = MDL_Taghvim(Me, tatti.z_Text)
+        Dim DateTMP As String = MDL_Taghvim(Me, Z_DateX.z_Text)
         ' An empty result means no date was picked, and the current date is kept.
         If DateTMP = Nothing Then Exit Sub
-        tatti.z_Text = DateTMP
+        Z_DateX.z_Text = DateTMP
     End Sub
 End Class

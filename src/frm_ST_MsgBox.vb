@@ -47,12 +47,12 @@ Public Class frm_ST_MsgBox
         Call MdlsPoblic.Mdl_FrmClosing(Me, Nothing)
     End Sub
 
-    Private Sub MdiMainForm_Paint(ByVal sender As System.Object, _
+    Private Sub frm_Paint(ByVal sender As System.Object, _
         ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Call MdlsGraphic.Mdl_Graphic(Me, System.Drawing.Color.Black, 5)
     End Sub
 
-    Sub CmdExit_Click(sender As Object, e As EventArgs) Handles CmdCancel.Click
+    Sub CmdCancel_Click(sender As Object, e As EventArgs) Handles CmdCancel.Click
 
         Me.DialogResult = DialogResult.Cancel
 

@@ -44,12 +44,12 @@ Public Class frm_ST_Taghvim
         '1- ابتدا فيلدهای دارای اطلاعات در صورت خالی بودن متذکر می شود.
         If txtMatn.Text = "" Then Call Mdl_EmptyError(ToltError, txtMatn, timTool, Label4.Text, "") : Exit Sub
         '2- یافتن رکوردهای تکراری در صورت وجود اطلاعات تکراری- اخطار داده می شود.
-        Dim WhereString As String = MDL_DB_Find_Data(Me, MdlsDataBank.Con, "Select Matn From ST_Taghvim" & _
+        Dim Found_Matn As String = MDL_DB_Find_Data(Me, MdlsDataBank.Con, "Select Matn From ST_Taghvim" & _
          " Where ID_STG <> " & Val(TableCode) & " AND Noe_STG =" & cmb_Noe.SelectedIndex & _
          " And Date_STG ='" & Replace(Mid(Z_Date1.z_Text, 6), "'", "''") & "'")
         ' Any text returned means another entry has the same calendar type and month/day. Nothing
         ' is saved.
-        If WhereString <> vbNullString Then MDL_MsgBox("اين تاريخ قبلا ذخيره شده است" & vbCrLf & WhereString, Noe_Msgbox.OkOnlyInfo, "") : Exit Sub
+        If Found_Matn <> vbNullString Then MDL_MsgBox("اين تاريخ قبلا ذخيره شده است" & vbCrLf & Found_Matn, Noe_Msgbox.OkOnlyInfo, "") : Exit Sub
 
         '3- در نهایت به ذخیره اطلاعات در دیتابس اقدام می شود.  
         S_Data()

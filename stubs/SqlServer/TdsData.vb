@@ -377,9 +377,9 @@ Public Class TdsWriter
     ''' <summary>datetime: days since 1900-01-01, then 1/300 seconds since midnight.</summary>
     Private Sub WriteDateTime(d As Date)
         Dim days = (d.Date - DateTimeBase).Days
-        Dim ticks = CLng(Math.Round(d.TimeOfDay.TotalMilliseconds * 0.3))
-        If ticks >= 300L * 86400 Then days += 1 : ticks = 0
+        Dim threeHundredths = CLng(Math.Round(d.TimeOfDay.TotalMilliseconds * 0.3))
+        If threeHundredths >= 300L * 86400 Then days += 1 : threeHundredths = 0
         I32(days)
-        I32(CInt(ticks))
+        I32(CInt(threeHundredths))
     End Sub
 End Class
