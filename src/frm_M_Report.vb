@@ -27,25 +27,25 @@ Public Class frm_M_Report
 		' the next checkbox.
 		If e.KeyChar <> ChrW(Keys.Enter) Then Exit Sub
 		Select Case sender.Name
-			Case CType(Me.txtCode1, Object).Name
+			Case Me.txtCode1.Name
 				Me.txtCode2.Focus()
-			Case CType(Me.txtCode2, Object).Name
+			Case Me.txtCode2.Name
 				Me.CHB_Noe.Focus()
-			Case CType(Me.Z_M_Tablo1, Object).Name
+			Case Me.Z_M_Tablo1.Name
 				Me.Z_M_Tablo2.Focus()
-			Case CType(Me.Z_M_Tablo2, Object).Name
+			Case Me.Z_M_Tablo2.Name
 				Me.CHB_Malek.Focus()
-			Case CType(Me.Z_M_Malek1, Object).Name
+			Case Me.Z_M_Malek1.Name
 				Me.Z_M_Malek2.Focus()
-			Case CType(Me.Z_M_Malek2, Object).Name
+			Case Me.Z_M_Malek2.Name
 				Me.CHB_Mantaghe.Focus()
-			Case CType(Me.Z_M_Mantaghe1, Object).Name
+			Case Me.Z_M_Mantaghe1.Name
 				Me.Z_M_Mantaghe2.Focus()
-			Case CType(Me.Z_M_Mantaghe2, Object).Name
+			Case Me.Z_M_Mantaghe2.Name
 				Me.CHB_ADD.Focus()
-			Case CType(Me.Z_M_ADD1, Object).Name
+			Case Me.Z_M_ADD1.Name
 				Me.Z_M_ADD2.Focus()
-			Case CType(Me.Z_M_ADD2, Object).Name
+			Case Me.Z_M_ADD2.Name
 				Me.CmdReport.Focus()
 		End Select
 	End Sub
@@ -67,33 +67,33 @@ Public Class frm_M_Report
 		CHB_ADD.CheckedChanged
 
 		Select Case sender.name
-			Case CType(Me.CHB_Code, Object).Name
+			Case Me.CHB_Code.Name
 				' A ticked box enables its range fields. CmdReport_Click reads only ranges whose
 				' box is ticked.
-				Me.txtCode1.Enabled = CType(sender.Checked, Boolean)
-				Me.txtCode2.Enabled = CType(sender.Checked, Boolean)
-				Me.lbl_Az_1.Enabled = CType(sender.Checked, Boolean)
-				Me.lbl_Ta_1.Enabled = CType(sender.Checked, Boolean)
-			Case CType(Me.CHB_Noe, Object).Name
-				Me.Z_M_Tablo1.Enabled = CType(sender.Checked, Boolean)
-				Me.Z_M_Tablo2.Enabled = CType(sender.Checked, Boolean)
-				Me.lbl_Az_2.Enabled = CType(sender.Checked, Boolean)
-				Me.lbl_Ta_2.Enabled = CType(sender.Checked, Boolean)
-			Case CType(Me.CHB_Malek, Object).Name
-				Me.Z_M_Malek1.Enabled = CType(sender.Checked, Boolean)
-				Me.Z_M_Malek2.Enabled = CType(sender.Checked, Boolean)
-				Me.lbl_Az_3.Enabled = CType(sender.Checked, Boolean)
-				Me.lbl_Ta_3.Enabled = CType(sender.Checked, Boolean)
-			Case CType(Me.CHB_Mantaghe, Object).Name
-				Me.Z_M_Mantaghe1.Enabled = CType(sender.Checked, Boolean)
-				Me.Z_M_Mantaghe2.Enabled = CType(sender.Checked, Boolean)
-				Me.lbl_Az_4.Enabled = CType(sender.Checked, Boolean)
-				Me.lbl_Ta_4.Enabled = CType(sender.Checked, Boolean)
-			Case CType(Me.CHB_ADD, Object).Name
-				Me.Z_M_ADD1.Enabled = CType(sender.Checked, Boolean)
-				Me.Z_M_ADD2.Enabled = CType(sender.Checked, Boolean)
-				Me.lbl_Az_5.Enabled = CType(sender.Checked, Boolean)
-				Me.lbl_Ta_5.Enabled = CType(sender.Checked, Boolean)
+				Me.txtCode1.Enabled = sender.Checked
+				Me.txtCode2.Enabled = sender.Checked
+				Me.lbl_Az_1.Enabled = sender.Checked
+				Me.lbl_Ta_1.Enabled = sender.Checked
+			Case Me.CHB_Noe.Name
+				Me.Z_M_Tablo1.Enabled = sender.Checked
+				Me.Z_M_Tablo2.Enabled = sender.Checked
+				Me.lbl_Az_2.Enabled = sender.Checked
+				Me.lbl_Ta_2.Enabled = sender.Checked
+			Case Me.CHB_Malek.Name
+				Me.Z_M_Malek1.Enabled = sender.Checked
+				Me.Z_M_Malek2.Enabled = sender.Checked
+				Me.lbl_Az_3.Enabled = sender.Checked
+				Me.lbl_Ta_3.Enabled = sender.Checked
+			Case Me.CHB_Mantaghe.Name
+				Me.Z_M_Mantaghe1.Enabled = sender.Checked
+				Me.Z_M_Mantaghe2.Enabled = sender.Checked
+				Me.lbl_Az_4.Enabled = sender.Checked
+				Me.lbl_Ta_4.Enabled = sender.Checked
+			Case Me.CHB_ADD.Name
+				Me.Z_M_ADD1.Enabled = sender.Checked
+				Me.Z_M_ADD2.Enabled = sender.Checked
+				Me.lbl_Az_5.Enabled = sender.Checked
+				Me.lbl_Ta_5.Enabled = sender.Checked
 		End Select
 	End Sub
 	Private Sub CheckBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
@@ -104,17 +104,17 @@ Public Class frm_M_Report
 			CHB_ADD.KeyPress
 		If e.KeyChar <> ChrW(Keys.Enter) Then Exit Sub
 		Select Case sender.Name
-			Case CType(Me.CHB_Code, Object).Name
+			Case Me.CHB_Code.Name
 				' Enter on a ticked box moves into its range. On an unticked box it skips to the
 				' next box.
 				If Me.txtCode1.Enabled Then Me.txtCode1.Focus() Else Me.CHB_Noe.Focus()
-			Case CType(Me.CHB_Noe, Object).Name
+			Case Me.CHB_Noe.Name
 				If Me.Z_M_Tablo1.Enabled Then Me.Z_M_Tablo1.Focus() Else Me.CHB_Malek.Focus()
-			Case CType(Me.CHB_Malek, Object).Name
+			Case Me.CHB_Malek.Name
 				If Me.Z_M_Malek1.Enabled Then Me.Z_M_Malek1.Focus() Else Me.CHB_Mantaghe.Focus()
-			Case CType(Me.CHB_Mantaghe, Object).Name
+			Case Me.CHB_Mantaghe.Name
 				If Me.Z_M_Mantaghe1.Enabled Then Me.Z_M_Mantaghe1.Focus() Else Me.CHB_ADD.Focus()
-			Case CType(Me.CHB_ADD, Object).Name
+			Case Me.CHB_ADD.Name
 				If Me.Z_M_ADD1.Enabled Then Me.Z_M_ADD1.Focus() Else Me.CmdReport.Focus()
 		End Select
 	End Sub
@@ -148,7 +148,7 @@ Public Class frm_M_Report
 		SQL_String = SQL_Filter
 		' Only the report button builds and shows the view. Any other sender, such as Button1,
 		' stops once SQL_String holds the filter.
-		If sender.name = CType(Me.CmdReport, Object).Name Then
+		If sender.name = Me.CmdReport.Name Then
 			' If the view cannot be created, the click stops before any data is opened.
 			If Not Mdl_DB_Sql_Command(Me, Con, " Create View " & TMP_Name & " AS " & SQL & SQL_Filter, True, "") Then Exit Sub
 			Dim s_Get As New DataSet
@@ -159,7 +159,7 @@ Public Class frm_M_Report
 	End Sub
 	Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 		SQL_String = Nothing
-		CmdReport_Click(CType(sender, Object), e)
+		CmdReport_Click(sender, e)
 		' The orders report gets the filter as bare "AND ..." clauses built against M_Tablo
 		' columns.
 		MDL_Form_Load(Me, frm_M_E_Report, VariantType.Null, SQL_String, True)
