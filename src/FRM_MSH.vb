@@ -149,8 +149,6 @@ Public Class frm_MSH
     Public Sub CmdEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdEdit.Click
         If Not Mdl_User_Level(Noe_User_Level.IS_Edit) Then Exit Sub
 
-        Dim MainFrmLoad As New Form
-
         If DGW.RowCount > 0 Then
             Select Case Noe_form
                 Case Zen_Noe_Form.Taghvim

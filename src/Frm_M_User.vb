@@ -110,7 +110,6 @@ L0:     Call MDL_MSGX(Me, "S_Data_" & Me.Text, True, "")
         Dim name = sender.Name
         If name = txtCode.Name OrElse name = txtPass2.Name Then Call MDL_Num_Adad(e, "")
         If Not e.KeyChar = Chr(13) Then Exit Sub
-        name = sender.Name
         If name = txtCode.Name Then
             txtName.Focus()
         ElseIf name = txtName.Name Then

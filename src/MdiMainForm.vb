@@ -52,7 +52,7 @@ Public Class MdiMainForm
     End Sub
     Private Sub frm_Main_Load(ByVal sender As Object, ByVal ez As System.EventArgs) Handles MyBase.Load
         Dim ds1, DS2, DS3, DS4 As New DataSet
-        Dim i, k_J, Lenght, z_lenght As Integer
+        Dim i As Integer
         Dim QRY As String
         Me.Cursor = Cursors.WaitCursor
         frm_Splash.lbl_Bar.Text = "در حال بارگذاري تصوير نقشه . . ."
@@ -92,18 +92,18 @@ Public Class MdiMainForm
             CH_L_Noe.Items.Add(ds1.Tables("DB").Rows(i)(0), True)
         Next
         If Not Mdl_DB_Open_Data(Me, DS2, Con, "Select Name_M_Malek From M_Malek", Nothing, "DB") Then Exit Sub
-        For k_J = 0 To DS2.Tables("DB").Rows.Count - 1
-            CH_L_Malek.Items.Add(DS2.Tables("DB").Rows(k_J)(0), True)
+        For i = 0 To DS2.Tables("DB").Rows.Count - 1
+            CH_L_Malek.Items.Add(DS2.Tables("DB").Rows(i)(0), True)
         Next
         QRY = ""
         If z_User.Code_Mantaghe > 0 Then QRY = " Where Code_M_Mantaghe = " & z_User.Code_Mantaghe
         If Not Mdl_DB_Open_Data(Me, DS3, Con, "Select Name_M_Mantaghe From M_Mantaghe " & QRY, Nothing, "DB") Then Exit Sub
-        For Lenght = 0 To DS3.Tables("DB").Rows.Count - 1
-            CH_L_Mantaghe.Items.Add(DS3.Tables("DB").Rows(Lenght)(0), True)
+        For i = 0 To DS3.Tables("DB").Rows.Count - 1
+            CH_L_Mantaghe.Items.Add(DS3.Tables("DB").Rows(i)(0), True)
         Next
         If Not Mdl_DB_Open_Data(Me, DS4, Con, "Select Name_M_ADD From M_ADD", Nothing, "DB") Then Exit Sub
-        For z_lenght = 0 To DS4.Tables("DB").Rows.Count - 1
-            CH_L_ADD.Items.Add(DS4.Tables("DB").Rows(z_lenght)(0), True)
+        For i = 0 To DS4.Tables("DB").Rows.Count - 1
+            CH_L_ADD.Items.Add(DS4.Tables("DB").Rows(i)(0), True)
         Next
         List_Ejare()
         Me.Cursor = Cursors.Default
@@ -112,10 +112,9 @@ Public Class MdiMainForm
     Private Sub List_Ejare()
         Dim DS1 As New DataSet
         Dim j, z As Integer
-        Dim DA As SqlClient.SqlDataAdapter
         CH_L_List.Items.Clear()
         CH_L_List.Items.Add("انتخاب همه", True)
-        If Not Mdl_DB_Open_Data(Me, DS1, Con, "Select Code_E, Matn,Code_MS From M_Ejare Where '" & Replace(Z_Date1.z_Text, "'", "''") & "' between Date_Start  and Date_End ", DA, "DB") Then Exit Sub
+        If Not Mdl_DB_Open_Data(Me, DS1, Con, "Select Code_E, Matn,Code_MS From M_Ejare Where '" & Replace(Z_Date1.z_Text, "'", "''") & "' between Date_Start  and Date_End ", Nothing, "DB") Then Exit Sub
         For j = 0 To DS1.Tables("DB").Rows.Count - 1
             ' Zero-padding to six digits lets cmdFilter_Click read the contract code back from the
             ' first six characters. Code 42 with Code_MS 7 shows as "000042 (7)- " followed by the
@@ -312,7 +311,7 @@ Public Class MdiMainForm
     ''' </summary>
     Dim xCode_List() As Long
     Public Sub cmdFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFilter.Click
-        Dim i, j, z, Code As Integer
+        Dim i, j, z, Count_List As Integer
         Dim Sql_NoeE As String = ""
         Dim SQL_List As String = ""
         cmdFilter.Enabled = False
@@ -346,7 +345,7 @@ Public Class MdiMainForm
                 If CH_L_Mantaghe.GetItemCheckState(i) = CheckState.Unchecked Then Sql_NoeE = Sql_NoeE & " AND Name_M_Mantaghe <> '" & CH_L_Mantaghe.Items(i).ToString.Replace("'", "''") & "'"
             Next
         End If
-        Code = 0
+        Count_List = 0
         ReDim xCode_List(-1)
         For i = 1 To CH_L_List.Items.Count - 1
             ' Reads back the six-digit code written by List_Ejare.
@@ -354,9 +353,9 @@ Public Class MdiMainForm
 
             If CH_L_List.GetItemCheckState(i) = CheckState.Unchecked Then
                 SQL_List = SQL_List & " AND M_Ejare_D.Code_E <> " & j
-                ReDim Preserve xCode_List(Code)
-                xCode_List(Code) = j
-                Code += 1
+                ReDim Preserve xCode_List(Count_List)
+                xCode_List(Count_List) = j
+                Count_List += 1
             End If
         Next
 

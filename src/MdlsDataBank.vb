@@ -25,9 +25,6 @@ Module MdlsDataBank
 OnError_Handler:
         On Error GoTo ErrorHandler
         '+++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
-        Dim db_Mdf_File As String
-        db_Mdf_File = db_Patch & xDbs_Dir & xDbs_File & "_Data.MDF"
-
         Sql_Pass = ";User ID='" & db_UserName & "';Password='" & db_Password & "';Integrated Security=False"
 
         db_strCon = "Data Source=" & db_ServerName & ";Initial Catalog=" & dbDataBase & Sql_Pass
@@ -38,9 +35,6 @@ OnError_Handler:
 
         Return True
 ErrorHandler:
-        Dim xErr As String
-        xErr = Err.Description
-
         If Err.Number = 5 And Left(Err.Description, 20) = "Cannot open database" Then
             ' The pool keeps the failed open for a while: cleared, the retry reaches the attached database.
             If MDL_Atach_DataBase(dbDataBase, xDbs_File, xDbs_Dir) Then SqlConnection.ClearPool(Conect) : GoTo OnError_Handler

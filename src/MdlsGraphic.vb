@@ -51,26 +51,18 @@ Module MdlsGraphic
     Sub Mdl_GotFocus(ByVal Setfocus As Boolean, ByVal sender As Object, ByVal SelectColor As Color, Optional ByVal SizeFont As Boolean = True)
         With CType(sender, TextBox)
             .SelectAll()
-            If True Then
-                .BackColor = SelectColor
-                If SizeFont Then
-                    Dim FS As Single = .Font.Size
-                    FS = FS + 1.0F
-                    .Font = New Font(.Font.Name, FS, .Font.Style, .Font.Unit)
-                End If
+            .BackColor = SelectColor
+            If SizeFont Then
+                .Font = New Font(.Font.Name, .Font.Size + 1.0F, .Font.Style, .Font.Unit)
             End If
         End With
     End Sub
 
     Sub Mdl_LostFocus(ByVal Setfocus As Boolean, ByVal sender As Object, ByVal TextColor As Color, Optional ByVal SizeFont As Boolean = True)
         With CType(sender, TextBox)
-            If True Then
-                .BackColor = TextColor
-                If SizeFont Then
-                    Dim FS As Single = .Font.Size
-                    FS = FS - 1.0F
-                    .Font = New Font(.Font.Name, FS, .Font.Style, .Font.Unit)
-                End If
+            .BackColor = TextColor
+            If SizeFont Then
+                .Font = New Font(.Font.Name, .Font.Size - 1.0F, .Font.Style, .Font.Unit)
             End If
         End With
     End Sub

@@ -176,11 +176,7 @@ ERR:
     End Sub
 
     Public Sub Mdl_Chang_Lang(ByVal z_Lang As Zen_Noe_Lang)
-        ' Return the Default input language
-        Dim Def_Lng As InputLanguage = InputLanguage.DefaultInputLanguage
-        Dim Cur_Lng As InputLanguage = InputLanguage.CurrentInputLanguage
         Dim Zen_Char As InputLanguage = Nothing
-        ' Return the Current input language
         ' Loop through the Installed language
         For Each Zen_Char In InputLanguage.InstalledInputLanguages
             ' Check the Language ID

@@ -27,7 +27,6 @@ Public Class Ocx_Tablo
 
     Private Sub Ocx_Tablo_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShapeContainer1.DoubleClick
         Dim zselect As Noe_Select
-        zselect = Noe_Select.Null_Noe
         ' Null_Noe from the map means the current state is kept.
         zselect = MdiMainForm.MAP.T_DblClick(Me)
         If zselect <> Noe_Select.Null_Noe Then

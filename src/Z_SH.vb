@@ -22,9 +22,6 @@ Public Class Z_SH
 
     Public Sub CmdSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSelect.Click
         Dim Note_sel
-        Note_sel = Nothing
-        Dim Frm_Tmp
-        Frm_Tmp = Nothing
         Dim EE As New KeyPressEventArgs(ChrW(Keys.Enter))
 
         Note_sel = MDL_Form_SMA(Me.FindForm, Me.x_Noe, True, True)

@@ -55,10 +55,8 @@ Public Class frm_M_Copy
             Exit Sub
         End If
 
-        Dim zod_me = sender.Name
-
         'ـــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــــ‌‌‌‌‌
-        If zod_me = Z_Date1.Name Then
+        If sender.Name = Z_Date1.Name Then
 
             With CmdSave
                 .Focus()

@@ -60,8 +60,7 @@ Public Class frm_M_Tablo
     Sub L_data()
         On Error GoTo L0
         Dim ds As New DataSet
-        Dim sqlDa As SqlClient.SqlDataAdapter = Nothing
-        If Not Mdl_DB_Open_Data(Me, ds, Con, "Select * from M_Tablo Where Code_T = " & TableCode, sqlDa, "DB") Then Exit Sub
+        If Not Mdl_DB_Open_Data(Me, ds, Con, "Select * from M_Tablo Where Code_T = " & TableCode, Nothing, "DB") Then Exit Sub
         With ds.Tables("DB")
             ' With no matching row, EditMode stays False and saving inserts a new record instead
             ' of updating.

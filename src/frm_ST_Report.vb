@@ -46,7 +46,7 @@ Public Class frm_ST_Report
                     If StiReport.ReportDescription = Rpt_Name Then
                         CBM_Rpt.Items.Add(StiReport.ReportAlias)
                         cRPT_Name(i) = FileName
-                        i += +1
+                        i += 1
                     End If
                 End If
             Next

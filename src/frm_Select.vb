@@ -119,8 +119,8 @@ Public Class frm_Select
     End Sub
 
     Private Sub DGW_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGW.KeyDown
-        ' KeyCode 46 is the Delete key. Here it clears the search and does not delete the row.
-        If e.KeyCode = 46 Then
+        ' Delete clears the search and does not delete the row.
+        If e.KeyCode = Keys.Delete Then
             TextBox1.Clear()
         End If
         ' Enter picks the highlighted row here, before the grid moves its current row down on it.
@@ -178,14 +178,11 @@ Public Class frm_Select
     End Sub
 
     Public Sub cmdDelet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelet.Click
-        Dim MsgBox As Boolean
-
         If DGW.RowCount = 0 Then
             Exit Sub
         End If
 
-        MsgBox = Mdl_MsgBox_Delete(Me, Name_Fild, Name_ID, Val(DGW.CurrentRow.Cells(1).Value), Con, "", "")
-        If MsgBox = True Then
+        If Mdl_MsgBox_Delete(Me, Name_Fild, Name_ID, Val(DGW.CurrentRow.Cells(1).Value), Con, "", "") Then
             TextBox_TextChanged(TextBox1, Nothing)
         End If
     End Sub

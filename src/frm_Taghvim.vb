@@ -105,14 +105,12 @@ Public Class frm_Taghvim
 
     Public Sub cmdPer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPer.Click
         MahDate = Pdate.AddMonths(MahDate, -1)
-        Dim x As String = Mdl_Date_Load(MahDate)
-        L_Data(x)
+        L_Data(Mdl_Date_Load(MahDate))
     End Sub
 
     Private Sub cmdNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNext.Click
         MahDate = Pdate.AddMonths(MahDate, 1)
-        Dim x As String = Mdl_Date_Load(MahDate)
-        L_Data(x)
+        L_Data(Mdl_Date_Load(MahDate))
     End Sub
 
 #End Region

@@ -197,8 +197,7 @@ Public Class Session
     ''' <summary>BACKUP DATABASE: a consistent copy of the database file at path.</summary>
     Friend Sub Backup(db As String, path As String)
         Dim target = Catalog.FullPath(path)
-        Dim canonical As String = Nothing
-        Dim file = If(db.Equals(DbName, StringComparison.OrdinalIgnoreCase), DbFile, Cat.Find(db, canonical))
+        Dim file = If(db.Equals(DbName, StringComparison.OrdinalIgnoreCase), DbFile, Cat.Find(db, Nothing))
         If file Is Nothing Then Throw New SqlServerException(911, "Database '" & db & "' does not exist. Make sure that the name is entered correctly.")
         Try
             If IO.File.Exists(target) Then IO.File.Delete(target)   ' WITH INIT

@@ -9,8 +9,7 @@ Public Class StartTests
                Assert.Equal("1390/05/15", Mdl_DecryptStr(Sql("Select UPD11 From Setting"), Update_Enc))
                Assert.Equal(2, CInt(Sql("Select count(*) From M_BGN")))
                ' The foreign keys that the upgrade added refuse a board of an unknown type.
-               Dim xError As String = ""
-               Assert.False(Mdl_DB_Sql_Command(Nothing, Con, "Insert into M_Tablo values(1,9,9,9,9,'x',1,1,1,1)", False, xError))
+               Assert.False(Mdl_DB_Sql_Command(Nothing, Con, "Insert into M_Tablo values(1,9,9,9,9,'x',1,1,1,1)", False))
                ' The next start runs no block again: a second CREATE TABLE M_BGN would fail.
                Mdl_Setting_Update_Master()
                Assert.Empty(Errors)
