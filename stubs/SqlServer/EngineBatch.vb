@@ -371,7 +371,7 @@ Partial Friend Class Batch
         RunBlock(asAt + 1, T.Count)
     End Sub
 
-    ''' <summary>CREATE/ALTER PROCEDURE or FUNCTION at i: its text is kept in the database (the rest of the batch, as SQL Server has it).</summary>
+    ''' <summary>CREATE/ALTER PROCEDURE, FUNCTION or TRIGGER at i: its text is kept in the database (the rest of the batch, as SQL Server has it).</summary>
     Private Sub StoreModule(i As Integer)
         Dim j As Integer
         Dim name = ObjName(i + 2, j)

@@ -194,14 +194,14 @@ Public Class CalendarTests
     Public Sub BackupWritesTheDatabaseToTheChosenFile()
         NewDatabase()
         Login()
-        Sql("Insert into M_Noe values(1,N'بيلبورد',-65536)")
+        Sql("Insert into M_Noe values(1,N'بيلبورد'," & Color.Red.ToArgb & ")")
         Dim target = IO.Path.Combine(NewFolder(), "ehs.EBak")
         Dim proposed As String = Nothing
         Dim before = "EHS_MAP_" & Replace(MeDate, "/", "_") & "__" & Now.Hour & "-" & Now.Minute
         Answer(Of Form)(Sub(f)
-                            Dim name = f.Controls.OfType(Of ComboBox).Single(Function(c) c.Text.StartsWith("EHS_MAP"))
-                            proposed = name.Text
-                            name.Text = target
+                            Dim nameBox = f.Controls.OfType(Of ComboBox).Single(Function(c) c.Text.StartsWith("EHS_MAP"))
+                            proposed = nameBox.Text
+                            nameBox.Text = target
                             f.Controls.OfType(Of Button).Single(Function(b) b.Text = "Save").PerformClick()
                         End Sub)
         Ui(Sub() Maps.My.MyProject.Forms.MdiMainForm.پشتيبانگيريازاطلاعاتToolStripMenuItem.PerformClick())
@@ -341,7 +341,7 @@ Public Class CalendarTests
     Public Sub CtrlNOnTheOrderFormAddsABoardRow()
         NewDatabase()
         Login()
-        For Each s In {"Insert into M_Noe values(1,N'بيلبورد',-65536)", "Insert into M_Malek values(1,N'شهرداري')",
+        For Each s In {"Insert into M_Noe values(1,N'بيلبورد'," & Color.Red.ToArgb & ")", "Insert into M_Malek values(1,N'شهرداري')",
                        "Insert into M_Mantaghe values(1,N'منطقه يك')", "Insert into M_ADD values(1,N'آزادي')",
                        "Insert into M_Tablo values(5,1,1,1,1,N'اول',10,10,1,1)"}
             Sql(s)

@@ -26,7 +26,8 @@ Public Class OrderTests
 
     ''' <summary>
     ''' Runs act on the next window of type T (and type name) that opens, also above another modal
-    ''' window, which TestEnv's answers don't reach: they look at the first modal window only.
+    ''' window, which TestEnv's answers don't reach while one of them runs: a timer does not tick
+    ''' during its own Tick.
     ''' </summary>
     Private Shared Sub Inner(Of T As Form)(ByVal act As Action(Of T), Optional ByVal typeName As String = Nothing)
         Dim tm As New Timer With {.Interval = 50}

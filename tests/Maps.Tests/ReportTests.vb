@@ -277,7 +277,7 @@ Public Class ReportTests
     ' Two of each lookup, three boards (the third archived), two customers and two orders with their boards.
     Private Sub Seed()
         UseReportFolder()
-        For Each s In {"Insert into M_Noe values(1,N'بيلبورد',-65536)", "Insert into M_Noe values(2,N'استرابورد',-16776961)",
+        For Each s In {"Insert into M_Noe values(1,N'بيلبورد'," & Color.Red.ToArgb & ")", "Insert into M_Noe values(2,N'استرابورد'," & Color.Blue.ToArgb & ")",
                        "Insert into M_Malek values(1,N'شهرداري')", "Insert into M_Malek values(2,N'خصوصي')",
                        "Insert into M_Mantaghe values(1,N'منطقه يك')", "Insert into M_Mantaghe values(2,N'منطقه دو')",
                        "Insert into M_ADD values(1,N'آزادي')", "Insert into M_ADD values(2,N'انقلاب')",
