@@ -356,14 +356,14 @@ L0:
     End Function
 
     Private Function SaveImage(ByVal keyfield As Integer, ByVal imagefield As Image) As Boolean
-        Dim countCmd As SqlCommand
+        Dim ImageCmd As SqlCommand
         Dim CountResult As Integer
         Dim SelectString As String = "SELECT COUNT(*) FROM [M_Ejare] WHERE (Code_E = @keyfield);"
         Dim UpdateString As String = "UPDATE [M_Ejare] SET [PIC] = @imagefield WHERE (Code_E = @keyfield);"
         On Error GoTo L0
-        countCmd = New SqlCommand(SelectString, Con)
+        ImageCmd = New SqlCommand(SelectString, Con)
 
-        With countCmd
+        With ImageCmd
             .Parameters.AddWithValue("@keyfield", keyfield)
             .Parameters.Clear()
             ' @imagefield must stay first in this array because Parameters(0) is filled below.

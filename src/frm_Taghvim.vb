@@ -54,10 +54,10 @@ Public Class frm_Taghvim
         MahDate = Pdate.ToDateTime(MyDate(0), MyDate(1), MyDate(2), 1, 1, 1, 1)
 
         Dim nleap As Integer = Pdate.GetDaysInMonth(MyDate(0), MyDate(1))
-        Dim temp = Pdate.ToDateTime(MyDate(0), MyDate(1), 1, 1, 1, 1, 1)
+        Dim First_Day = Pdate.ToDateTime(MyDate(0), MyDate(1), 1, 1, 1, 1, 1)
         ' Weekday counted with Saturday as 1 is also the cell number of day 1. A 31-day month
         ' starting on Tuesday (4) fills cells 4 to 34.
-        Dim Shanbe As Integer = DatePart(DateInterval.Weekday, temp, FirstDayOfWeek.Saturday, FirstWeekOfYear.Jan1)
+        Dim Shanbe As Integer = DatePart(DateInterval.Weekday, First_Day, FirstDayOfWeek.Saturday, FirstWeekOfYear.Jan1)
         ' Indexes 0 to 37; the largest used is 31 + 7 - 1 = 37, and 0 is never filled.
         Dim AllDay(37) As String
         Dim i As Integer = 0
